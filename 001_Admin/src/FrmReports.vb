@@ -153,7 +153,7 @@ Public Class FrmReports
             End If
 
         Catch ex As Exception
-            MsgBox("Error Occurred:" + CChr(10) + ex.ToString)
+            MsgBox("Error Occurred:" + Chr(10) + ex.ToString)
         End Try
 
         ' This sits outside Try so the connection is closed even after an error. Closing an
