@@ -242,9 +242,9 @@ Public Class FrmInsertCustomer
             TxtZip.DataBindings.Add(New Binding("Text", localDS, "Result.Zip"))
             TxtPhone.DataBindings.Add(New Binding("Text", localDS, "Result.Phone"))
             TxtEmail.DataBindings.Add(New Binding("Text", localDS, "Result.Email"))
-            DtpDOB.DataBindings.Add(New Binding("Text", localDS, "Result.DOB"))
+            DtpDOB.DataBindings.Add(New Binding("Value", localDS, "Result.DOB"))
             TxtCCNumber.DataBindings.Add(New Binding("Text", localDS, "Result.CreditCardNum"))
-            DtpCCValidUpto.DataBindings.Add(New Binding("Text", localDS, "Result.CreditCardValidUpto"))
+            DtpCCValidUpto.DataBindings.Add(New Binding("Value", localDS, "Result.CreditCardValidUpto"))
 
             ' The connection must be closed here, because Fill was given an already open
             ' connection and leaves it open. Otherwise Open in the submit handler would fail on an

@@ -129,9 +129,9 @@ Public Class FrmInsertActor
             TxtActorID.DataBindings.Add(New Binding("Text", ResultSet, "Result.ActorID"))
             TxtFName.DataBindings.Add(New Binding("Text", ResultSet, "Result.FirstName"))
             TxtLName.DataBindings.Add(New Binding("Text", ResultSet, "Result.LastName"))
-            ' DOB is bound through the picker's Text property, so it goes through the same
-            ' MM/dd/yyyy text form that Submit later reads back.
-            DtpDOB.DataBindings.Add(New Binding("Text", ResultSet, "Result.DOB"))
+            ' DOB is bound to the picker's Value; Submit reads back its Text, the MM/dd/yyyy form
+            ' set above.
+            DtpDOB.DataBindings.Add(New Binding("Value", ResultSet, "Result.DOB"))
             TxtBackground.DataBindings.Add(New Binding("Text", ResultSet, "Result.Background"))
 
             ' Close the connection.

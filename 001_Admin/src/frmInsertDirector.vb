@@ -181,7 +181,7 @@ Public Class FrmInsertDirector
                 "Result.FirstName"))
             TxtLName.DataBindings.Add(New Binding("Text", DataSet1, _
                 "Result.LastName"))
-            DtpDOB.DataBindings.Add(New Binding("Text", DataSet1, _
+            DtpDOB.DataBindings.Add(New Binding("Value", DataSet1, _
                 "Result.DOB"))
             TxtBackground.DataBindings.Add(New Binding("Text", DataSet1, _
                 "Result.Background"))
