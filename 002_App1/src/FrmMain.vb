@@ -5,6 +5,10 @@ Public Class FrmMain
     Public Shared ObjSearch As FrmSearch
     Public Shared ObjRegistration As FrmRegistration
 
+    <STAThread()> Public Shared Sub Main()
+        Application.Run(New FrmMain)
+    End Sub
+
     Public Sub New()
         MyBase.New()
 

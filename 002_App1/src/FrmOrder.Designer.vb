@@ -166,8 +166,7 @@ Partial Class FrmOrder
         '
         'SqlConnection1
         '
-        Me.SqlConnection1.ConnectionString = "data source=dbserver.example;initial catalog=movies;persist security info=False;user " & _
-        "id=sa;workstation id=workstation.example;packet size=4096"
+        Me.SqlConnection1.ConnectionString = StrConnectionString
         '
         'FrmOrder
         '

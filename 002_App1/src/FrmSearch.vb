@@ -122,8 +122,8 @@ Public Class FrmSearch
                                 "WHERE a.MovID = e.MovID AND e.ActorID = b.ActorID AND a.DirID = c.DirID " & _
                                 "AND a.ProdID = d.ProdID "
                 If Not BlnSearchTextBlank Then
-                    StrAutoSearch = StrAutoSearch & "AND (b.FirstName LIKE @SearchText " & _
-                                    "OR b.LastName LIKE @SearchText) "
+                    StrAutoSearch = StrAutoSearch & "AND (c.FirstName LIKE @SearchText " & _
+                                    "OR c.LastName LIKE @SearchText) "
                     ObjCommand.Parameters.AddWithValue("@SearchText", TxtSearch.Text & "%")
 
                 End If
