@@ -29,6 +29,11 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again whenever ShowInTaskbar re-creates the window (Submit, Configure
+        ' Application): the defaults are set once, so the folders typed in are kept.
+        Static Loaded As Boolean
+        If Loaded Then Exit Sub
+        Loaded = True
         ' These paths end with a backslash because file names are appended to them without a
         ' separator.
         txtSource.Text = "F:\Creative\Source\"
