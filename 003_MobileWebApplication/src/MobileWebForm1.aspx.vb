@@ -6,7 +6,6 @@ Public Class MobileWebForm1
     'This call is required by the Web Form Designer.
     Private Sub InitializeComponent()
         Me.SqlDataAdapter1 = New System.Data.SqlClient.SqlDataAdapter()
-        Me.OleDbConnection1 = New System.Data.OleDb.OleDbConnection()
         Me.SqlSelectCommand1 = New System.Data.SqlClient.SqlCommand()
         Me.SqlInsertCommand1 = New System.Data.SqlClient.SqlCommand()
         Me.SqlUpdateCommand1 = New System.Data.SqlClient.SqlCommand()
@@ -58,8 +57,7 @@ Public Class MobileWebForm1
         '
         'SqlConnection1
         '
-        Me.SqlConnection1.ConnectionString = "data source=dbhost.example;initial catalog=master;integrated security=SSPI;persis" & _
-        "t security info=True;workstation id=dbhost.example;packet size=4096"
+        Me.SqlConnection1.ConnectionString = System.Configuration.ConfigurationManager.AppSettings("SqlConnection1.ConnectionString")
         '
         'DataSet11
         '
@@ -194,6 +192,10 @@ Public Class MobileWebForm1
         DataAdapterObj.Dispose()
         ActiveForm = Form7
 
+    End Sub
+
+    Private Sub cmdStartAgain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStartAgain.Click
+        ActiveForm = Form1
     End Sub
 
 End Class
