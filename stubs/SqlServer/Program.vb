@@ -16,13 +16,6 @@
 ' Environment: SQLSERVER_PORT (1433); SQLSERVER_PG_HOST (127.0.0.1), SQLSERVER_PG_PORT (5432),
 ' SQLSERVER_PG_USER and SQLSERVER_PG_PASSWORD (sqlserver, sqlserver): a PostgreSQL login that may
 ' create databases; SQLSERVER_TRACE=1 prints each statement as PostgreSQL gets it.
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports System.Threading
-Imports Npgsql
 
 Public Module Program
     Public PgHost, PgUser, PgPassword As String
@@ -79,7 +72,9 @@ Public Module Program
         Dim draft = catalog & "_draft"
         Using admin = Session.OpenPg("postgres")
             Dim sql = Sub(text As String) Call New NpgsqlCommand(text, admin).ExecuteNonQuery()
-            Dim exists = CLng(New NpgsqlCommand($"SELECT count(*) FROM pg_database WHERE datname = '{catalog.Replace("'", "''")}'", admin).ExecuteScalar()) > 0
+            Dim query As New NpgsqlCommand("SELECT count(*) FROM pg_database WHERE datname = $1", admin)
+            query.Parameters.Add(New NpgsqlParameter With {.Value = catalog})
+            Dim exists = CLng(query.ExecuteScalar()) > 0
             If exists AndAlso Not fresh Then
                 Console.WriteLine($"Catalog {catalog} is there already.")
                 Return 0

@@ -1,12 +1,3 @@
-Imports System.Collections.Concurrent
-Imports System.Data
-Imports System.Globalization
-Imports System.IO
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports Npgsql
-Imports NpgsqlTypes
-
 ''' <summary>One client connection: its TDS conversation and the PostgreSQL connection behind it.</summary>
 Public Class Session
     ''' <summary>Per catalog: its table and column names, by lower-case name.</summary>

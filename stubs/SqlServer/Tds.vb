@@ -1,8 +1,3 @@
-Imports System.Data.SqlTypes
-Imports System.Globalization
-Imports System.IO
-Imports System.Text
-
 ''' <summary>One client message: the packets of one request joined together.</summary>
 Public Class TdsMessage
     Public Type, Status As Byte

@@ -1,5 +1,3 @@
-Imports System.Text
-
 ''' <summary>A piece of T-SQL text.</summary>
 Public Class Tok
     Public Kind As Char   ' W word, Q quoted name, S string, P @parameter, N number, O other, _ space or comment
