@@ -75,12 +75,16 @@ Public Class ShowReports
         ' DataSource applies only to this request, so each click runs the query again.
         Dim ds As DataSet = GetSalesReport()
         dgAccountDetails.DataSource = ds
+        Session("Report") = ds
+        dgAccountDetails.CurrentPageIndex = 0
         dgAccountDetails.DataBind()
     End Sub
 
     Private Sub CmdMoviesInDemand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMoviesInDemand.Click
         Dim ds As DataSet = GetMoviesInDemand()
         dgAccountDetails.DataSource = ds
+        Session("Report") = ds
+        dgAccountDetails.CurrentPageIndex = 0
         dgAccountDetails.DataBind()
     End Sub
 
@@ -159,6 +163,8 @@ Public Class ShowReports
     Private Sub CmdFrequentCustDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdFrequentCustDetails.Click
         Dim ds As DataSet = GetCustomerDetails()
         dgAccountDetails.DataSource = ds
+        Session("Report") = ds
+        dgAccountDetails.CurrentPageIndex = 0
         dgAccountDetails.DataBind()
     End Sub
    
@@ -166,6 +172,8 @@ Public Class ShowReports
         ' The page index is zero-based and must be set before DataBind so the binding renders the
         ' chosen page.
         dgAccountDetails.CurrentPageIndex = e.NewPageIndex
+        ' The grid keeps no rows between requests: page the report that the last click showed.
+        dgAccountDetails.DataSource = Session("Report")
         dgAccountDetails.DataBind()
     End Sub
 
