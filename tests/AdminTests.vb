@@ -2,19 +2,13 @@
 ''' 001_Admin's jobs, each opened from the main window's menus as the staff opens them.
 ''' </summary>
 Public Class AdminTests
-    Implements IDisposable
+    Inherits FormTests
 
     Private ReadOnly Main As New FrmMainAdmin
 
     Public Sub New()
         MsgBoxes.Reset(DialogResult.Yes)
         Main.Show()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-            Frm.Close()
-        Next
     End Sub
 
     ''' <summary>Searches Table by Field in a new edit/delete window and returns the window.</summary>

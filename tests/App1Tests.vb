@@ -3,7 +3,7 @@
 ''' with ActorMovie rows, which no screen writes, so the class puts a small catalogue in place.
 ''' </summary>
 Public Class App1Tests
-    Implements IDisposable
+    Inherits FormTests
 
     Private ReadOnly Main As New App1.FrmMain
     ''' <summary>The two movies' IDs, put in place by the first test.</summary>
@@ -26,12 +26,6 @@ Public Class App1Tests
             Films = Films.OrderBy(Function(Id) Id).ToArray()
         End If
         Main.Show()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-            Frm.Close()
-        Next
     End Sub
 
     ''' <summary>Searches by Kind and returns the movie IDs the list shows, in order.</summary>

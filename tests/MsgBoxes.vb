@@ -35,3 +35,14 @@ Public Class MsgBoxes
         Next
     End Sub
 End Class
+
+''' <summary>A test class whose forms are all closed after each test.</summary>
+Public MustInherit Class FormTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each Frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            Frm.Close()
+        Next
+    End Sub
+End Class
