@@ -26,7 +26,9 @@ Public Class QuizTests
     Public Sub TwoPlayersAndTheHighScore()
         Using Db As New SqlClient.SqlConnection(Master)
             Db.Open()
-            Call New SqlClient.SqlCommand("UPDATE Userrecord SET MaxScore = 0", Db).ExecuteNonQuery()
+            Dim Reset As New SqlClient.SqlCommand("UPDATE Userrecord SET MaxScore = @Score", Db)
+            Reset.Parameters.AddWithValue("@Score", 0)
+            Reset.ExecuteNonQuery()
         End Using
         Dim Page As New Web(Quiz)
         Assert.Contains("Please enter your name.", Page.Post("TxtEnterName", "", "BtnStart", "Start"))
