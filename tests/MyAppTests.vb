@@ -92,7 +92,7 @@ Public Class MyAppTests
     <Fact>
     Public Sub DroppedMemoGivesSummaryAndMoves()
         Watch()
-        File.WriteAllText(Src & "memo.doc", "BelneBex daily sales" & vbLf &
+        File.WriteAllText(Src & "memo.doc", "Daily sales" & vbLf &
             "Memo number is SP042, sold today" & vbLf & "Shop: Main Street" & vbLf &
             "Total amount (in USD): 1234.50" & vbLf & "Signed" & vbLf & "Manager" & vbLf)
         Assert.True(WaitFor(Function() File.Exists(Done & "memo.doc")))

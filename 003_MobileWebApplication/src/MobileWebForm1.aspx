@@ -1,7 +1,7 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="MobileWebApplication.MobileWebForm1" %>
 <%@ Register TagPrefix="mobile" Namespace="System.Web.UI.MobileControls" Assembly="MobileControls" %>
 <mobile:Form id="Form1" runat="server">
-  <mobile:Label id="LblWelcomeMsg" runat="server" Text="Welcome to the BelneBex movie quiz!" /><br />
+  <mobile:Label id="LblWelcomeMsg" runat="server" Text="Welcome to the movie quiz!" /><br />
   <mobile:Label id="LblName" runat="server" Text="Your name:" />
   <mobile:TextBox id="TxtEnterName" runat="server" />
   <mobile:RequiredFieldValidator id="RequiredFieldValidator1" runat="server" ControlToValidate="TxtEnterName" ErrorMessage="Please enter your name." /><br />

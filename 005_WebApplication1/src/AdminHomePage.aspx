@@ -1,7 +1,7 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="WebApplication1.AdminHomePage" %>
 <html>
 <body>
-<asp:Label id="lblMasters" runat="server" Text="BelneBex staff pages" />
+<asp:Label id="lblMasters" runat="server" Text="Staff pages" />
 <asp:Panel id="Panel1" runat="server">
 <asp:HyperLink id="HyperLink1" runat="server" NavigateUrl="AddNewMovies.aspx" Text="Add Movie" /><br />
 <asp:HyperLink id="HyperLink2" runat="server" NavigateUrl="AddNewProducer.aspx" Text="Add Producer" /><br />
