@@ -175,7 +175,7 @@ Public Class AdminTests
     End Sub
 
     <Fact>
-    Public Sub ExistingActorIdShowsTheSqlErrorAndKeepsTheForm()
+    Public Sub ExistingActorOrMovieIdShowsTheSqlErrorAndKeepsTheForm()
         Db("INSERT INTO Actor (ActorID, FirstName, LastName) VALUES (@p0, @p1, @p2)", "A0102", "Liv", "Ullmann")
         Main.MitmActor.PerformClick()
         Dim Frm As FrmInsertActor = FrmMainAdmin.ObjActor
@@ -186,6 +186,24 @@ Public Class AdminTests
         Assert.Contains("Number: 2627", MsgBoxes.Texts.Single())
         Assert.True(Frm.Visible)
         Assert.Equal("Liv", Db("SELECT FirstName FROM Actor WHERE ActorID = @p0", "A0102"))
+
+        Dim MovID As String = NextId("Movie", "MovID")
+        Db("INSERT INTO Movie (MovID, MovTitle) VALUES (@p0, @p1)", MovID, "Wild Strawberries")
+        MsgBoxes.Texts.Clear()
+        Main.MitmMovie.PerformClick()
+        Dim Mov As FrmInsertMovie = FrmMainAdmin.ObjMovie
+        With Mov
+            .TxtMovieID.Text = MovID
+            .TxtMovieTitle.Text = "Cries and Whispers"
+            .TxtDirectorID.Text = "D0101"
+            .TxtProducerID.Text = "P001"
+            .TxtDuration.Text = "91"
+            .TxtRelYear.Text = "1972"
+            .CmdSubmit.PerformClick()
+        End With
+        Assert.Contains("Number: 2627", MsgBoxes.Texts.Single())
+        Assert.True(Mov.Visible)
+        Assert.Equal("Wild Strawberries", Db("SELECT MovTitle FROM Movie WHERE MovID = @p0", MovID))
     End Sub
 
     ''' <summary>Puts an order for Video in place, placed Days days ago.</summary>

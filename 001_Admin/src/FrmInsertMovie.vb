@@ -179,6 +179,9 @@ Partial Public Class FrmInsertMovie
                                     "Message: " & SqlExcept.Message & vbCr & _
                                     "Procedure: " & SqlExcept.Procedure & vbCr & _
                                     "Line: " & SqlExcept.LineNumber.ToString)
+                    SqlConnection1.Close()
+                    SqlDataAdapter1.Dispose()
+                    Exit Sub
 
                 Catch SysExcept As Exception
                     ' Failures that are not from SQL Server land here, such as text that cannot be
