@@ -112,6 +112,7 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
+        icoNotify.Dispose()
         Application.Exit()
     End Sub
 
@@ -128,6 +129,7 @@ Public Class Form1
     End Sub
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+        icoNotify.Dispose()
         Application.Exit()
     End Sub
 
