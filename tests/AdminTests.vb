@@ -115,7 +115,7 @@ Public Class AdminTests
             .TxtCategory.Text = "Noir"
             .CmdSubmit.PerformClick()
         End With
-        Dim Ud As FrmUpdateDelete = FindEach("Movie", Id, "Movie Id=" & Id, "Movie Title=persona g", "Release Year=1966", "Category=Noir")
+        Dim Ud As FrmUpdateDelete = FindEach("Movie", Id, "Movie Id=" & Id, "Movie Title=persona g", "Release Year=1966", "Category=noir")
         Dim Frm As FrmInsertMovie = OpenForUpdate(Of FrmInsertMovie)(Ud)
         Assert.Equal("85", Frm.TxtDuration.Text)
         Frm.TxtDuration.Text = "83"

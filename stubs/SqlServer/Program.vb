@@ -5,7 +5,8 @@
 ' typed parameters, result sets with SQL Server's types, row counts, errors with SQL Server's
 ' numbers, and the browse-mode table and key information that SqlCommandBuilder asks for. It runs
 ' no SQL itself: it turns each statement into PostgreSQL (Translator.vb) and hands it to a
-' PostgreSQL server, one database per catalog, named in lower case (catalog Movies: movies).
+' PostgreSQL server, one database per catalog, named in lower case (catalog Movies: movies), whose
+' character columns compare without regard to case, as under SQL Server's default collation.
 ' Written from the MS-TDS documentation and the calls the parts make.
 '
 '   SqlServer                          serve until stopped
@@ -85,6 +86,8 @@ Public Module Program
             s.Open(draft)
             ' T-SQL's + joins strings: PostgreSQL's text concatenation under that name.
             Dim ok = s.Execute("CREATE OPERATOR + (LEFTARG = text, RIGHTARG = text, FUNCTION = textcat)", Nothing, False, New Tokens)
+            ' The character columns' collation: SQL Server's default, which ignores case, not accents.
+            ok = ok AndAlso s.Execute("CREATE COLLATION ci (provider = icu, locale = 'und-u-ks-level2', deterministic = false)", Nothing, False, New Tokens)
             For Each batch In Regex.Split(File.ReadAllText(path), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
                 ok = ok AndAlso s.Execute(batch, Nothing, False, New Tokens)
             Next

@@ -23,8 +23,10 @@ End Class
 ''' Turns the T-SQL that the parts send into PostgreSQL. Names of tables and columns are case-
 ''' insensitive as under SQL Server: each name found in the catalog is written quoted, in the
 ''' catalog's spelling, so results carry that spelling; aliases keep the spelling written. In
-''' CREATE TABLE names are kept as written. "@name" becomes "$n". The string "+" operator is one
-''' that the catalog's database defines (see Program.RunFile).
+''' CREATE TABLE names are kept as written, and character columns take collation ci, so that =, <>,
+''' IN and keys ignore case as under SQL Server's default collation. "@name" becomes "$n". The
+''' string "+" operator and collation ci are ones that the catalog's database defines (see
+''' Program.RunFile).
 ''' </summary>
 Public Class Translator
     Private ReadOnly Names As Dictionary(Of String, String)
@@ -217,7 +219,9 @@ Public Class Translator
                 If f IsNot Nothing Then sb.Append(f) : i = close + 1 : isAlias = False : Continue While
             End If
             If isName AndAlso Ddl AndAlso IsColumnStart(i) Then
-                sb.Append(Quote(k.Text, False)).Append(" "c).Append(TypeName(nx, b, i))
+                Dim type = TypeName(nx, b, i)
+                sb.Append(Quote(k.Text, False)).Append(" "c).Append(type)
+                If {"varchar", "char", "text"}.Contains(type.Split("("c)(0).ToLowerInvariant()) Then sb.Append(" COLLATE ci")
                 Continue While
             End If
             Select Case True
@@ -230,7 +234,9 @@ Public Class Translator
                 Case Not isName
                     sb.Append(k.Text)
                 Case k.Kind = "W"c AndAlso u = "LIKE"
-                    sb.Append("ILIKE") ' SQL Server's default collation ignores case
+                    ' SQL Server's default collation ignores case. ILIKE takes no collation that ignores
+                    ' case itself (ci), so its left side is compared under the database's own.
+                    sb.Append("COLLATE ""default"" ILIKE")
                 Case k.Kind = "W"c AndAlso u = "AS"
                     sb.Append(k.Text) : isAlias = True : i += 1 : Continue While
                 Case k.Kind = "W"c AndAlso (u = "CLUSTERED" OrElse u = "NONCLUSTERED")
