@@ -101,9 +101,8 @@ Public Class AdminTests
         Assert.False(DeleteFound(Ud, "Producer", "ProdID", Id))
     End Sub
 
-    <Fact>
-    Public Sub MovieIsAddedFoundUpdatedAndDeleted()
-        Dim Id As String = NextId("Movie", "MovID")
+    ''' <summary>Opens the movie form, fills it in for movie Id, submits and returns the form.</summary>
+    Private Function SubmitMovie(ByVal Id As String) As FrmInsertMovie
         Main.MitmMovie.PerformClick()
         With FrmMainAdmin.ObjMovie
             .TxtMovieID.Text = Id
@@ -115,6 +114,13 @@ Public Class AdminTests
             .TxtCategory.Text = "Noir"
             .CmdSubmit.PerformClick()
         End With
+        Return FrmMainAdmin.ObjMovie
+    End Function
+
+    <Fact>
+    Public Sub MovieIsAddedFoundUpdatedAndDeleted()
+        Dim Id As String = NextId("Movie", "MovID")
+        SubmitMovie(Id)
         Dim Ud As FrmUpdateDelete = FindEach("Movie", Id, "Movie Id=" & Id, "Movie Title=persona g", "Release Year=1966", "Category=noir")
         Dim Frm As FrmInsertMovie = OpenForUpdate(Of FrmInsertMovie)(Ud)
         Assert.Equal("85", Frm.TxtDuration.Text)
@@ -190,17 +196,7 @@ Public Class AdminTests
         Dim MovID As String = NextId("Movie", "MovID")
         Db("INSERT INTO Movie (MovID, MovTitle) VALUES (@p0, @p1)", MovID, "Wild Strawberries")
         MsgBoxes.Texts.Clear()
-        Main.MitmMovie.PerformClick()
-        Dim Mov As FrmInsertMovie = FrmMainAdmin.ObjMovie
-        With Mov
-            .TxtMovieID.Text = MovID
-            .TxtMovieTitle.Text = "Cries and Whispers"
-            .TxtDirectorID.Text = "D0101"
-            .TxtProducerID.Text = "P001"
-            .TxtDuration.Text = "91"
-            .TxtRelYear.Text = "1972"
-            .CmdSubmit.PerformClick()
-        End With
+        Dim Mov As FrmInsertMovie = SubmitMovie(MovID)
         Assert.Contains("Number: 2627", MsgBoxes.Texts.Single())
         Assert.True(Mov.Visible)
         Assert.Equal("Wild Strawberries", Db("SELECT MovTitle FROM Movie WHERE MovID = @p0", MovID))
