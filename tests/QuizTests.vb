@@ -21,13 +21,13 @@ Public Class QuizTests
         End Using
     End Function
 
-    ' The second game runs in the same session after Start again, so its score must start from 0.
+    ' The first game finds no record yet; the second runs in the same session after Start again, so
+    ' its score must start from 0.
     <Fact>
     Public Sub TwoPlayersAndTheHighScore()
         Using Db As New SqlClient.SqlConnection(Master)
             Db.Open()
-            Dim Reset As New SqlClient.SqlCommand("UPDATE Userrecord SET MaxScore = @Score", Db)
-            Reset.Parameters.AddWithValue("@Score", 0)
+            Dim Reset As New SqlClient.SqlCommand("DELETE FROM Userrecord", Db)
             Reset.ExecuteNonQuery()
         End Using
         Dim Page As New Web(Quiz)

@@ -173,6 +173,7 @@ Public Class MobileWebForm1
         SelectCmd = "Select UserName , MaxScore from Userrecord where MaxScore = (select max(MaxScore) from UserRecord)"
         Dim DataAdapterObj As New SqlClient.SqlDataAdapter(SelectCmd, SqlConnection1)
         DataAdapterObj.Fill(Mytable)
+        If Mytable.Tables(0).Rows.Count = 0 Then Mytable.Tables(0).Rows.Add(New Object() {"", -1})
         MaxScore = CType(Mytable.Tables(0).Rows(0).Item(1), Integer)
         Dim latestUser As String = CType(Mytable.Tables(0).Rows(0).Item(0), String)
         latestScore = CInt(Session("Score"))
