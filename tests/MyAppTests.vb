@@ -9,6 +9,8 @@ Public Class MyAppTests
     Private ReadOnly Frm As Form1
     Private ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "myapp-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Src As String = Root & "/src/", Dest As String = Root & "/dest/", Done As String = Root & "/done/"
+    Const Memo As String = "Daily sales" & vbLf & "Memo number is SP042, sold today" & vbLf & "Shop: Main Street" & vbLf &
+        "Total amount (in USD): 1234.50" & vbLf & "Signed" & vbLf & "Manager" & vbLf
 
     Public Sub New()
         MsgBoxes.Reset()
@@ -26,14 +28,14 @@ Public Class MyAppTests
         If Directory.Exists(Root) Then Directory.Delete(Root, True)
     End Sub
 
-    ''' <summary>Makes the three folders, types them in and submits.</summary>
-    Private Sub Watch()
+    ''' <summary>Makes the three folders, types them in (ending with Slash) and submits.</summary>
+    Private Sub Watch(Optional ByVal Slash As String = "/")
         For Each Dir As String In {Src, Dest, Done}
             Directory.CreateDirectory(Dir)
         Next
-        Frm.txtSource.Text = Src
-        Frm.txtDest.Text = Dest
-        Frm.txtProcessedFile.Text = Done
+        Frm.txtSource.Text = Src.TrimEnd("/"c) & Slash
+        Frm.txtDest.Text = Dest.TrimEnd("/"c) & Slash
+        Frm.txtProcessedFile.Text = Done.TrimEnd("/"c) & Slash
         Click(Frm.TabDest, Frm.BtnOK)
     End Sub
 
@@ -92,9 +94,7 @@ Public Class MyAppTests
     <Fact>
     Public Sub DroppedMemoGivesSummaryAndMoves()
         Watch()
-        File.WriteAllText(Src & "memo.doc", "Daily sales" & vbLf &
-            "Memo number is SP042, sold today" & vbLf & "Shop: Main Street" & vbLf &
-            "Total amount (in USD): 1234.50" & vbLf & "Signed" & vbLf & "Manager" & vbLf)
+        File.WriteAllText(Src & "memo.doc", Memo)
         Assert.True(WaitFor(Function() File.Exists(Done & "memo.doc")))
         Assert.False(File.Exists(Src & "memo.doc"))
         Dim Summary As New XmlDocument
@@ -119,6 +119,35 @@ Public Class MyAppTests
         Dim Listed As List(Of String) = Frm.lstEvents.Items.Cast(Of String).ToList()
         Assert.Contains(Listed, Function(Text) Text.StartsWith(Name & ": "))
         Assert.DoesNotContain("not MyApp's", Listed)
+    End Sub
+
+    ' Folders typed without a closing slash, and a name too long for the tray icon's tip (63 characters).
+    <Fact>
+    Public Sub FoldersWithoutSlashAndALongNameStillWork()
+        Dim Name As String = New String("m"c, 60) & ".doc"
+        Watch("")
+        File.WriteAllText(Src & Name, Memo)
+        Assert.True(WaitFor(Function() File.Exists(Done & Name)))
+        Assert.True(File.Exists(Dest & "Summary.xml"))
+        Assert.True(Frm.watchDir.EnableRaisingEvents)
+    End Sub
+
+    ' A processed file of the same name stays in the way: the move gives up and says so. Without
+    ' that, the handler would spin until the timer frees the name after 20 s, and the test fails.
+    <Fact>
+    Public Sub MoveThatKeepsFailingIsLogged()
+        Dim Name As String = "again-" & Guid.NewGuid().ToString("N") & ".doc"
+        Watch()
+        File.WriteAllText(Done & Name, "processed before")
+        Using Unblock As New Threading.Timer(Sub(State) File.Delete(Done & Name), Nothing, 20000, Threading.Timeout.Infinite)
+            File.WriteAllText(Src & Name, Memo)
+            Assert.True(WaitFor(Function() Frm.icoNotify.Icon Is GetType(Form1).GetField("m_Error", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Frm)))
+        End Using
+        Assert.True(File.Exists(Src & Name))
+        Assert.Equal("processed before", File.ReadAllText(Done & Name))
+        Click(Frm.TabDest, Frm.btnRefresh)
+        Assert.Contains(Frm.lstEvents.Items.Cast(Of String), Function(Text) Text.StartsWith(Name & ": "))
+        Assert.True(Frm.watchDir.EnableRaisingEvents)
     End Sub
 
     <Fact>

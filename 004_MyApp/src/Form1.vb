@@ -34,8 +34,7 @@ Public Class Form1
         Static Loaded As Boolean
         If Loaded Then Exit Sub
         Loaded = True
-        ' These paths end with a backslash because file names are appended to them without a
-        ' separator.
+        ' File names are joined to these paths with Path.Combine, so a closing backslash is optional.
         txtSource.Text = "F:\Creative\Source\"
         txtProcessedFile.Text = "F:\Creative\Processed\"
         txtDest.Text = "F:\Creative\Destination\"
@@ -147,7 +146,8 @@ Public Class Form1
         watchDir.EnableRaisingEvents = False
 
         icoNotify.Icon = m_Info
-        icoNotify.Text = "Processed: " & e.Name
+        ' A tray icon's tip takes at most 63 characters.
+        icoNotify.Text = Microsoft.VisualBasic.Left("Processed: " & e.Name, 63)
 
         Dim pathWordDoc As Object
         Dim objApp As New Word.ApplicationClass
@@ -180,9 +180,8 @@ Public Class Form1
             docAmount = docAmount.Substring(23)
 
             ' The file is recreated for every document, so it only holds the latest memo and
-            ' amount. The folder text must end with a backslash because the file name is appended
-            ' directly.
-            writer = New XmlTextWriter(txtDest.Text & "Summary.xml", Nothing)
+            ' amount.
+            writer = New XmlTextWriter(System.IO.Path.Combine(txtDest.Text, "Summary.xml"), Nothing)
             writer.Formatting = Formatting.Indented
             writer.WriteComment("Summary of sales at BelneBex")
             writer.WriteStartElement("Sales")
@@ -199,11 +198,11 @@ Public Class Form1
 
             icoNotify.Icon = m_ready
             ' Tag is only set after a successful write; the link treats an unset Tag as no file.
-            LinkLabel1.Tag = txtDest.Text & "Summary.xml"
+            LinkLabel1.Tag = System.IO.Path.Combine(txtDest.Text, "Summary.xml")
 
         Catch ex As Exception
             icoNotify.Icon = m_Error
-            icoNotify.Text = "Error in " & e.Name
+            icoNotify.Text = Microsoft.VisualBasic.Left("Error in " & e.Name, 63)
             If optGenerateLog.Checked Then
                 evtLog.WriteEntry(e.Name & ": " & ex.Message)
             End If
@@ -213,14 +212,19 @@ Public Class Form1
             watchDir.EnableRaisingEvents = True
         End Try
 
-        'just loop until the file has been released from Word
-        Do While True
+        'wait up to five seconds for Word to release the file; a move that still fails is an error
+        For nTry As Integer = 1 To 50
             Try
-                System.IO.File.Move(e.FullPath, txtProcessedFile.Text & e.Name)
-                Exit Do
+                System.IO.File.Move(e.FullPath, System.IO.Path.Combine(txtProcessedFile.Text, e.Name))
+                Exit For
             Catch ex As Exception
+                If nTry = 50 Then
+                    icoNotify.Icon = m_Error
+                    If optGenerateLog.Checked Then evtLog.WriteEntry(e.Name & ": " & ex.Message)
+                End If
+                Threading.Thread.Sleep(100)
             End Try
-        Loop
+        Next
     End Sub
 
     Private Sub BtnViewSummary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -250,7 +254,7 @@ Public Class Form1
 
     Private Sub BtnSummary_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSummary.Click
         Try
-            Dim objReader As New IO.StreamReader(txtDest.Text & "Summary.xml")
+            Dim objReader As New IO.StreamReader(IO.Path.Combine(txtDest.Text, "Summary.xml"))
             LblSummary.Text = objReader.ReadToEnd
             objReader.Close()
         Catch ex As Exception
