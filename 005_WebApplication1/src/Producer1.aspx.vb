@@ -51,8 +51,7 @@ Public Class Producer1
         '
         'SqlConnection1
         '
-        Me.SqlConnection1.ConnectionString = "data source=localhost;initial catalog=Movies;persist security info=False;user id" & _
-        "=sa;workstation id=DEVHOST.example;packet size=4096"
+        Me.SqlConnection1.ConnectionString = CStr(Application("strConnect"))
         '
         'SqlInsertCommand1
         '

@@ -42,7 +42,7 @@ Public Class ShowReports
 
         ' set the connection string to the correct connection parameters for opening the
         ' data source
-        strConn = "data source=localhost;initial catalog=Movies;persist security info=False;user id=sa;packet size=4096"
+        strConn = Application("strConnect")
         '========================================================================================================================================
         '                               Specify the SQL Query
         '========================================================================================================================================
@@ -98,7 +98,7 @@ Public Class ShowReports
 
         ' set the connection string to the correct connection parameters for opening the
         ' data source
-        strConn = "data source=localhost;initial catalog=Movies;persist security info=False;user id=sa;packet size=4096"
+        strConn = Application("strConnect")
         '========================================================================================================================================
         '                               Specify the SQL Query
         '========================================================================================================================================
@@ -135,7 +135,7 @@ Public Class ShowReports
 
         ' set the connection string to the correct connection parameters for opening the
         ' data source
-        strConn = "data source=localhost;initial catalog=Movies;persist security info=False;user id=sa;packet size=4096"
+        strConn = Application("strConnect")
         '========================================================================================================================================
         '                               Specify the SQL Query
         '========================================================================================================================================
