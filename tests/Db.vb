@@ -16,9 +16,9 @@ Public Module Database
     End Function
 
     ''' <summary>Table's next ID as the site makes it from one more than the highest number in characters
-    ''' 2 to 5 of Column: an order's number padded to four digits, any other's after "00".</summary>
+    ''' 2 to 5 of Column: that number padded to four digits after Column's first letter.</summary>
     Public Function NextId(ByVal Table As String, ByVal Column As String) As String
         Dim Number As Integer = CInt(Db("SELECT ISNULL(MAX(CONVERT(int, SUBSTRING(" & Column & ", 2, 4))), 0) + 1 FROM " & Table))
-        Return Column(0) & If(Table = "Orders", Number.ToString("0000"), "00" & Number)
+        Return Column(0) & Number.ToString("0000")
     End Function
 End Module

@@ -84,6 +84,8 @@ Public Class StaffPagesTests
     <Fact>
     Public Sub AddMovie()
         Db("DELETE FROM Movie WHERE MovTitle = @p0", "Webtest Gamma")
+        ' Numbers up to 99 taken: the next ID, M0100, still fits the five-character column.
+        Db("INSERT INTO Movie (MovID, MovTitle) VALUES (@p0, @p1)", "M0099", "Webtest 99")
         Dim Page As New Web(Root & "AddNewMovies.aspx")
         Assert.Contains("<option value=""DW1"">WandaWebb</option>", Page.Html)
         Assert.Contains("<option value=""" & Producer & """>Webtest Producer 1</option>", Page.Html)
@@ -95,26 +97,30 @@ Public Class StaffPagesTests
         Fields(7) = "95"
         Assert.DoesNotContain("<span id=""Label8"">", Page.Post(Fields))
         Assert.Equal(95, CInt(Db("SELECT Duration FROM Movie WHERE MovID = @p0 AND MovTitle = @p1 AND DirID = @p2 AND ProdID = @p3", Id, "Webtest Gamma", "DW1", Producer)))
+        Db("DELETE FROM Movie WHERE MovID = @p0", "M0099")
     End Sub
 
     <Fact>
     Public Sub AddProducer()
         Db("DELETE FROM Producer WHERE Name = @p0", "Webtest Added")
+        Db("INSERT INTO Producer VALUES (@p0, @p1)", "P0099", "Webtest 99")
         Dim Id As String = NextId("Producer", "ProdID")
         Dim Page As New Web(Root & "AddNewProducer.aspx")
         Assert.Contains(">Producer Added Successfully<", Page.Post("txtName", "Webtest Added", "CmdAddNewProducer", "Add Producer"))
         Assert.Equal("Webtest Added", Db("SELECT Name FROM Producer WHERE ProdID = @p0", Id))
+        Db("DELETE FROM Producer WHERE ProdID = @p0", "P0099")
     End Sub
 
     <Fact>
     Public Sub AddVideo()
         Db("DELETE FROM Video WHERE Format = @p0", "Laserdisc")
+        Db("INSERT INTO Video (VideoID) VALUES (@p0)", "V0099")
         Dim Id As String = NextId("Video", "VideoID")
         Dim Page As New Web(Root & "AddNewVideo.aspx")
         Assert.Contains("<option value=""" & MovieB & """>Webtest Beta</option>", Page.Html)
         Assert.Contains(">Video Added Successfully<", Page.Post("cmbMovie", MovieB, "txtFormat", "Laserdisc", "txtPrice", "4.25", "CmdAddNewVideo", "Add Video"))
         Assert.Equal(4.25D, CDec(Db("SELECT Price FROM Video WHERE VideoID = @p0 AND MovID = @p1 AND Format = @p2", Id, MovieB, "Laserdisc")))
-        Db("DELETE FROM Video WHERE VideoID = @p0", Id)
+        Db("DELETE FROM Video WHERE VideoID IN (@p0, @p1)", Id, "V0099")
     End Sub
 
     <Fact>

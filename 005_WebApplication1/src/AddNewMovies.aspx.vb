@@ -124,10 +124,11 @@ Public Class AddNewMovies
             Dim dr As SqlDataReader
             dr = cmdMasters.ExecuteReader(CommandBehavior.SingleRow)
             While dr.Read()
-                MovieId = dr.GetInt32(0).ToString()
+                MovieId = dr.GetInt32(0).ToString("0000")
             End While
-            ' The prefix is fixed, so 13 becomes "M0013" and 7 becomes "M007".
-            MovieId = "M00" + MovieId
+            ' The number fills the four characters after the prefix, so 13 becomes "M0013" and 7
+            ' becomes "M0007".
+            MovieId = "M" + MovieId
             oConn.Close()
             ' There is no column list, so the values must follow the Movie table's column order.
             strSelect = "insert into Movie values (@MovieId, @MovTitle, @DirId,@ProdId,@Duration,@Description,@Category,@ReleaseYear);"
@@ -169,6 +170,7 @@ Public Class AddNewMovies
             cmdInsert.Connection.Close()
 
         Catch excp As Exception
+            oConn.Close()
             Me.Label8.Visible = True
             ' Only the exception's Source is shown, not its message.
             Me.Label8.Text = excp.Source.ToString()

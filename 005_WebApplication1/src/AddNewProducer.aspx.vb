@@ -51,16 +51,16 @@ Public Class AddNewProducer
             Dim ProddId As String
             cnn.Open()
             ' Characters 2 to 5 of each ID are read as a number and incremented. For example, a
-            ' highest ID of "P004" gives 4 + 1 = 5, and an empty table gives 0 + 1 = 1.
+            ' highest ID of "P0004" gives 4 + 1 = 5, and an empty table gives 0 + 1 = 1.
             Dim cmd As SqlCommand = New SqlCommand("Select IsNull(Max(convert(int,substring(ProdID,2,4))),0)+1 as ProducerId from Producer", cnn)
             Dim rdr As SqlDataReader
             ' The aggregate always returns exactly one row, so the loop body runs once.
             rdr = cmd.ExecuteReader(CommandBehavior.SingleRow)
             While rdr.Read
-                ProddId = rdr.GetInt32(0).ToString
+                ProddId = rdr.GetInt32(0).ToString("0000")
             End While
-            ' The prefix is added to the number as text, so 5 becomes "P005".
-            ProddId = "P00" + ProddId
+            ' The number fills the four characters after the prefix, so 5 becomes "P0005".
+            ProddId = "P" + ProddId
             ' Closing the connection also ends the reader, which must happen before the insert can
             ' use this connection.
             cnn.Close()
@@ -81,6 +81,7 @@ Public Class AddNewProducer
             lblError.Visible = 1
             lblError.Text = "Producer Added Successfully"
         Catch exc As Exception
+            cnn.Close()
             lblError.Visible = 1
             ' This shows the name of the component that raised the error, not its message.
             lblError.Text = exc.Source.ToString

@@ -71,14 +71,14 @@ Public Class AddNewVideo
             Dim videoId As String
             cnn.Open()
             ' Characters 2 to 5 of each ID are read as a number and incremented. For example,
-            ' "V007" gives 8, and an empty table gives 1, which becomes "V001" below.
+            ' "V0007" gives 8, and an empty table gives 1, which becomes "V0001" below.
             Dim cmd As SqlCommand = New SqlCommand("Select IsNull(Max(convert(int,substring(VideoID,2,4))),0)+1 as VideoId from Video", cnn)
             Dim rdr As SqlDataReader
             rdr = cmd.ExecuteReader(CommandBehavior.SingleRow)
             While rdr.Read
-                videoId = rdr.GetInt32(0).ToString
+                videoId = rdr.GetInt32(0).ToString("0000")
             End While
-            videoId = "V00" + videoId
+            videoId = "V" + videoId
             ' Closing the connection also ends the reader, so the insert can then run on this
             ' connection.
             cnn.Close()
@@ -105,6 +105,7 @@ Public Class AddNewVideo
             lblError.Visible = 1
             lblError.Text = "Video Added Successfully"
         Catch exc As Exception
+            cnn.Close()
             lblError.Visible = 1
             ' This shows the name of the component that raised the error, not its message.
             lblError.Text = exc.Source.ToString
