@@ -126,6 +126,10 @@ Public Class StaffPagesTests
     <Fact>
     Public Sub ProducersGridPagesEditsAndDeletes()
         Db("DELETE FROM Producer WHERE Name LIKE @p0", "Webtest Temp%")
+        ' Webtest Temp comes alone on the last page, ten rows a page.
+        Do Until CInt(Db("SELECT COUNT(*) FROM Producer")) Mod 10 = 0
+            Db("INSERT INTO Producer VALUES (@p0, @p1)", NextId("Producer", "ProdID"), "Webtest Filler")
+        Loop
         Dim Id As String = NextId("Producer", "ProdID")
         Db("INSERT INTO Producer VALUES (@p0, @p1)", Id, "Webtest Temp")
         Dim Page As New Web(Root & "Producer1.aspx")
@@ -141,6 +145,7 @@ Public Class StaffPagesTests
         Page.Post("__EVENTTARGET", Target(Page.Html, ">Webtest Temp Renamed<", "Delete"))
         Assert.Equal(0, CInt(Db("SELECT COUNT(*) FROM Producer WHERE ProdID = @p0", Id)))
         Assert.DoesNotContain("Webtest Temp", Page.Html)
+        Assert.Equal(10, Regex.Matches(Page.Html, ">Edit<").Count)
     End Sub
 
     <Fact>

@@ -110,6 +110,8 @@ Public Class Producer1
         customerRow = Me.DsProducer1.Producer.FindByProdID(ProdID)
         customerRow.Delete()
         Me.SqlDataAdapter1.Update(Me.DsProducer1, "Producer")
+        ' The only row of the last page is gone with it: show the page before.
+        If Me.DataGrid1.Items.Count = 1 AndAlso Me.DataGrid1.CurrentPageIndex > 0 Then Me.DataGrid1.CurrentPageIndex -= 1
 
         Me.DataGrid1.DataBind()
     End Sub
