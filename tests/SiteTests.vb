@@ -191,6 +191,7 @@ Public Class CustomerPagesTests
 
     <Fact>
     Public Sub SignedOutVisitorMustSignInToAddToTheCart()
+        Assert.Contains(">This Customer Id Does not Exist<", New Web(Root & "SignIn.aspx").Post("txtCustID", "abc", "CmdSignIn", "Sign In"))
         Dim Page As New Web(Root & "Search.WebForm1.aspx")
         Page.Post("lstSearch", "Movie", "txtSearch", "Webtest", "CmdSearch", "Search")
         Page.Post("__EVENTTARGET", Target(Page.Html, ">Webtest Alpha<", "Add to Cart"))
@@ -229,7 +230,9 @@ Public Class CustomerPagesTests
     <Fact>
     Public Sub MyAccountShowsOrdersAndTheirVideos()
         Dim Page As New Web(Root & "MyAccount.aspx")
-        Assert.Contains("This Customer Id Does not Exist", Page.Post("txtCustID", "999999", "btnGetData", "Get Data"))
+        For Each Unknown As String In {"999999", "abc"}
+            Assert.Contains("This Customer Id Does not Exist", Page.Post("txtCustID", Unknown, "btnGetData", "Get Data"))
+        Next
         Page.Post("txtCustID", CStr(CustID), "btnGetData", "Get Data")
         Assert.DoesNotContain("This Customer Id Does not Exist", Page.Html)
         Page.Post("__EVENTTARGET", Target(Page.Html, ">" & OldOrder & "<", "Details"))

@@ -34,12 +34,15 @@ Public Class MyAccount
     Private Sub btnGetData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetData.Click
         Dim objRentals As New localhost.BelneBexAccDet
         Dim ds As DataSet
+        If Not Page.IsValid Then Exit Sub
         Try
             ds = objRentals.GetMyAccount(txtCustID.Text)
             dgAccountDetails.DataSource = ds
             dgAccountDetails.DataBind()
-        Catch
-
+        Catch exc As Exception
+            ' Shown where the customer ID's own error would be.
+            CustomValidator1.ErrorMessage = exc.Message
+            CustomValidator1.IsValid = False
         End Try
     End Sub
 
@@ -68,7 +71,12 @@ Public Class MyAccount
         mySqlConnection = New SqlConnection(PrecisionSQLConnect)
         mySqlDataAdapter = New SqlDataAdapter(PrecisionSQLCmd, mySqlConnection)
         mySqlDataAdapter.SelectCommand.Parameters.Add(New SqlParameter("@CustId", "" & args.Value))
-        mySqlDataAdapter.Fill(myCustomerDs, "Customer")
+        ' Text that is no whole number is no customer's ID, and is not looked up.
+        If Integer.TryParse(args.Value, Nothing) Then
+            mySqlDataAdapter.Fill(myCustomerDs, "Customer")
+        Else
+            myCustomerDs.Tables.Add("Customer")
+        End If
 
         If myCustomerDs.Tables("Customer").DefaultView.Count = 0 Then
             Me.CustomValidator1.ErrorMessage = "This Customer Id Does not Exist"

@@ -9,6 +9,8 @@ Public Class SignIn
     Protected WithEvents lblError As Label
 
     Private Sub CmdSignIn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdSignIn.Click
+        ' Text that is no whole number is no customer's ID, and is not looked up.
+        If Not Integer.TryParse(txtCustID.Text, Nothing) Then lblError.Text = "This Customer Id Does not Exist" : Return
         Dim cnn As New SqlConnection(CStr(Application("strConnect")))
         Dim cmd As New SqlCommand("SELECT CreditCardNum, CreditCardValidUpto FROM Customer WHERE CustID = @CustID", cnn)
         cmd.Parameters.AddWithValue("@CustID", txtCustID.Text)
