@@ -16,7 +16,7 @@ Public Module Site
             For i As Integer = 1 To 11
                 Db("INSERT INTO Producer VALUES (@p0, @p1)", NextId("Producer", "ProdID"), "Webtest Producer " & i)
             Next
-            For Each Movie As Object() In {New Object() {"Webtest Alpha", "VHS", 3D, "DW1", "Wanda", "Webb", "AW1", "Walter", "Wise", "Webtest Producer 1"},
+            For Each Movie As Object() In {New Object() {"Webtest Alpha", "VHS", 3.25D, "DW1", "Wanda", "Webb", "AW1", "Walter", "Wise", "Webtest Producer 1"},
                                           New Object() {"Webtest Beta", "DVD", 2.5D, "DW2", "Dora", "Dunn", "AW2", "Bill", "Bond", "Webtest Producer 2"}}
                 Dim Id As String = NextId("Movie", "MovID")
                 Db("INSERT INTO Director VALUES (@p0, @p1, @p2, NULL, NULL)", Movie(3), Movie(4), Movie(5))
@@ -29,7 +29,7 @@ Public Module Site
                "Web", "Webtest", #1/1/1980#, "4111111111111111", #12/31/2030#)
             For i As Integer = 0 To 11
                 Db("INSERT INTO Orders VALUES (@p0, @p1, (SELECT MAX(CustID) FROM Customer WHERE LastName = @p2), @p3, @p4); INSERT INTO OrderDetail VALUES (@p0, (SELECT MIN(VideoID) FROM Video INNER JOIN Movie ON Video.MovID = Movie.MovID WHERE MovTitle = @p5), @p3)",
-                   NextId("Orders", "OrderID"), Now.AddDays(If(i = 11, -10, 0)), "Webtest", 3, If(i = 11, 7.5D, 9D), If(i = 11, "Webtest Beta", "Webtest Alpha"))
+                   NextId("Orders", "OrderID"), Now.AddDays(If(i = 11, -10, 0)), "Webtest", 3, If(i = 11, 7.5D, 9.75D), If(i = 11, "Webtest Beta", "Webtest Alpha"))
             Next
         End If
         CustID = Db("SELECT MAX(CustID) FROM Customer WHERE LastName = @p0", "Webtest")
@@ -187,6 +187,16 @@ Public Class CustomerPagesTests
             Assert.Contains(">Webtest Alpha<", Page.Html)
             Assert.DoesNotContain(">Webtest Beta<", Page.Html)
         Next
+        ' Eleven movies found by one search fill two pages; the second shows the one left over.
+        Db("INSERT INTO Actor VALUES (@p0, @p1, @p2, NULL, NULL)", "AW3", "Pia", "Page")
+        For i As Integer = 1 To 11
+            Db("INSERT INTO Movie VALUES (@p0, @p1, @p2, (SELECT ProdID FROM Movie WHERE MovID = @p3), 90, NULL, NULL, 2002); INSERT INTO ActorMovie VALUES (@p4, @p0); INSERT INTO Video VALUES (@p5, @p0, @p6, 1)",
+               NextId("Movie", "MovID"), "Paging " & i, "DW2", MovieB, "AW3", NextId("Video", "VideoID"), "DVD")
+        Next
+        Page.Post("lstSearch", "Movie", "txtSearch", "Paging", "CmdSearch", "Search")
+        Dim Found As String = AllPages(Page)
+        Assert.Equal(11, Regex.Matches(Found, ">Paging \d+<").Count)
+        Assert.DoesNotContain(">Webtest Alpha<", Found)
     End Sub
 
     <Fact>
@@ -222,9 +232,25 @@ Public Class CustomerPagesTests
         Page.Post("__EVENTTARGET", Target(Page.Html, ">Webtest Beta<", "Remove"))
         Dim Order As String = NextId("Orders", "OrderID")
         Page.Post("CmdPlaceOrder", "Place Order")
-        Assert.Equal(1, CInt(Db("SELECT COUNT(*) FROM Orders WHERE OrderID = @p0 AND CustID = @p1 AND TotalQtyOrdered = @p2 AND OrderValue = @p3", Order, CustID, 2, 6)))
+        Assert.Equal(1, CInt(Db("SELECT COUNT(*) FROM Orders WHERE OrderID = @p0 AND CustID = @p1 AND TotalQtyOrdered = @p2 AND OrderValue = @p3", Order, CustID, 2, 6.5D)))
         Assert.Equal(1, CInt(Db("SELECT COUNT(*) FROM OrderDetail WHERE OrderID = @p0", Order)))
         Assert.Equal(2, CInt(Db("SELECT Qty FROM OrderDetail WHERE OrderID = @p0 AND VideoID = @p1", Order, VideoA)))
+    End Sub
+
+    <Fact>
+    Public Sub OrdersPlacedAtOnceAreAllKept()
+        Dim Pages As New List(Of Web)
+        For i As Integer = 1 To 8
+            Dim Page As Web = SignedIn()
+            Page.Post("lstSearch", "Movie", "txtSearch", "Webtest Alpha", "CmdSearch", "Search")
+            Page.Post("__EVENTTARGET", Target(Page.Html, ">Webtest Alpha<", "Add to Cart"))
+            Pages.Add(Page)
+        Next
+        Dim Orders As Integer = CInt(Db("SELECT COUNT(*) FROM Orders"))
+        Dim Customers As List(Of Threading.Thread) = Pages.ConvertAll(Function(Page) New Threading.Thread(Sub() Page.Post("CmdPlaceOrder", "Place Order")))
+        Customers.ForEach(Sub(Customer) Customer.Start())
+        Customers.ForEach(Sub(Customer) Customer.Join())
+        Assert.Equal(Orders + 8, CInt(Db("SELECT COUNT(*) FROM Orders")))
     End Sub
 
     <Fact>

@@ -5,6 +5,7 @@ Public Class Search
     Inherits System.Web.UI.Page
     Dim Cart As New DataTable
     Private CartView As New DataView
+    Private Shared OrderLock As New Object
 
 #Region " Web Form Designer Generated Code "
 
@@ -81,6 +82,7 @@ Public Class Search
             Dim da As New SqlDataAdapter(strSQL, objConnect)
             da.Fill(ds)
             DataGrid1.DataSource = ds
+            Session("Movies") = ds
             DataGrid1.DataBind()
             Session("LoadPage") = "No"
 
@@ -92,8 +94,10 @@ Public Class Search
 
     Private Sub DataGrid1_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles DataGrid1.PageIndexChanged
         DataGrid1.CurrentPageIndex = e.NewPageIndex
+        ' The grid keeps no rows between requests: page the list that the last search or Show All
+        ' gave.
+        DataGrid1.DataSource = Session("Movies")
         DataGrid1.DataBind()
-        CmdShowAllRecords_Click(source, e)
     End Sub
 
     Private Sub CmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSearch.Click
@@ -128,6 +132,7 @@ Public Class Search
         da.SelectCommand.Parameters.Add(New SqlParameter("@Search", txtSearch.Text))
         da.Fill(ds)
         DataGrid1.DataSource = ds
+        Session("Movies") = ds
         DataGrid1.DataBind()
 
     End Sub
@@ -153,7 +158,7 @@ Public Class Search
 
         Dim strMovie, strMovId, strFormat, strSQL As String
         Dim strVideoId As String
-        Dim intPrice As Integer
+        Dim intPrice As Decimal
         Dim row As DataRow
 
         Action = e.CommandName.ToString
@@ -179,7 +184,7 @@ Public Class Search
             strMovie = objDataReader.GetString(1)
             strVideoId = objDataReader.GetString(2)
             strFormat = objDataReader.GetString(3)
-            intPrice = CInt(objDataReader.GetDecimal(4))
+            intPrice = objDataReader.GetDecimal(4)
         Loop
         objDataReader.Close()
         objConnect.Close()
@@ -250,7 +255,7 @@ Public Class Search
         End If
 
         newQty = CDbl((strQty))
-        If newQty <= 0 Then
+        If newQty <= 0 OrElse newQty <> Int(newQty) Then
             Label2.Visible = True
             Label2.Text = "Quantity should be a positive Numeric value"
             Exit Sub
@@ -263,7 +268,7 @@ Public Class Search
         Dim newrow As DataRow
         Cart = CType(Session("ShoppingCart"), DataTable)
         CartView = New DataView(Cart)
-        CartView.RowFilter = "MovId='" & OldId & "'"
+        CartView.RowFilter = "MovId='" & OldId & "' AND VideoId='" & strVideoId & "'"
         If (CartView.Count > 0) Then
             strMovie = CStr(CartView(0).Item("Movie"))
             strVideoId = CStr(CartView(0).Item("VideoId"))
@@ -299,7 +304,7 @@ Public Class Search
         strMovId = CType(e.Item.Cells(2), TableCell).Text
         Cart = CType(Session("ShoppingCart"), DataTable)
         CartView = New DataView(Cart)
-        CartView.RowFilter = "MovId='" & strMovId & "'"
+        CartView.RowFilter = "MovId='" & strMovId & "' AND VideoId='" & CType(e.Item.Cells(4), TableCell).Text & "'"
         If (CartView.Count > 0) Then
             CartView.Delete(0)
         End If
@@ -325,12 +330,12 @@ Public Class Search
         End If
         Dim Qty As String
         Dim subTotal As Integer
-        Dim Total As Integer
+        Dim Total As Decimal
         Total = 0
         subTotal = 0
         icount = 0
         For i = 0 To iItemCount - 1
-            Dim myVideoPrice As Integer = CType(CartView(i).Item(4), Integer)
+            Dim myVideoPrice As Decimal = CType(CartView(i).Item(4), Decimal)
             Dim myVideoQty As Integer = CType(CartView(i).Item(5), Integer)
             icount += CartView(i).Item(5)
             Total += (myVideoQty * myVideoPrice)
@@ -339,77 +344,82 @@ Public Class Search
 
         ''create New Connection
         Dim objConnect As New SqlConnection(CType(strConnect, String))
-        objConnect.Open()
-        Dim strSQL As String
+        ' One order at a time: two orders could otherwise read the same highest ID below.
+        SyncLock OrderLock
+            objConnect.Open()
+            Dim strSQL As String
 
-        ''Generate an Order Id. First retrieve the max value from the table.
-        ''Then Manupulite the value obtained for generating the Order id.
-        strSQL = "Select IsNull(Max(convert(int,substring(OrderID,2,4))),0)+1 as orderId from Orders"
+            ''Generate an Order Id. First retrieve the max value from the table.
+            ''Then Manupulite the value obtained for generating the Order id.
+            strSQL = "Select IsNull(Max(convert(int,substring(OrderID,2,4))),0)+1 as orderId from Orders"
 
-        Dim objCommand As New SqlCommand(strSQL, objConnect)
-        Dim objDataReader As SqlDataReader
+            Dim objCommand As New SqlCommand(strSQL, objConnect)
+            Dim objDataReader As SqlDataReader
 
-        'Create an Instance of the Data Reader. 
-        objDataReader = objCommand.ExecuteReader
+            'Create an Instance of the Data Reader. 
+            objDataReader = objCommand.ExecuteReader
 
-        'Fetch the Information from the Data Reader.
-        Dim OrderId As String
+            'Fetch the Information from the Data Reader.
+            Dim OrderId As String
 
-        Do While objDataReader.Read
-            OrderId = CType(objDataReader.GetInt32(0), String)
-        Loop
+            Do While objDataReader.Read
+                OrderId = CType(objDataReader.GetInt32(0), String)
+            Loop
 
-        objDataReader.Close()
-        objConnect.Close()
+            objDataReader.Close()
+            objConnect.Close()
 
-        Dim objNewCommand As SqlCommand
-        Dim strPrice As String
-        Dim CustId As String
-        strPrice = OrderId
-        OrderId = "O"
-        If strPrice.Length = 1 Then
+            Dim objNewCommand As SqlCommand
+            Dim strPrice As String
+            Dim CustId As String
+            strPrice = OrderId
+            OrderId = "O"
+            If strPrice.Length = 1 Then
 
-            OrderId = OrderId + "000"
-        ElseIf strPrice.Length = 2 Then
+                OrderId = OrderId + "000"
+            ElseIf strPrice.Length = 2 Then
 
-            OrderId = OrderId + "00"
-        ElseIf strPrice.Length = 3 Then
+                OrderId = OrderId + "00"
+            ElseIf strPrice.Length = 3 Then
 
-            OrderId = OrderId + "0"
-        End If
-        OrderId = OrderId + strPrice
-        CustId = CStr(Session("CustId"))
+                OrderId = OrderId + "0"
+            End If
+            OrderId = OrderId + strPrice
+            CustId = CStr(Session("CustId"))
 
-        objConnect.Open()
-        strSQL = "Insert Into Orders Values(@OrderId,@OrderDate,@CustId," & CType(icount, String) & "," & CType(Total, String) & ")"
-        objNewCommand = New SqlCommand(strSQL, objConnect)
-        objNewCommand.Parameters.Add(New SqlParameter("@OrderId", OrderId))
-        objNewCommand.Parameters.Add(New SqlParameter("@OrderDate", CStr(Now)))
-        objNewCommand.Parameters.Add(New SqlParameter("@CustId", CustId))
-        objNewCommand.ExecuteNonQuery()
-        objNewCommand = Nothing
-        objConnect.Close()
-        objConnect.Open()
-
-        ''Now, We will take each item from the Session object and Place an order for that Item.
-        Dim VideoId As String
-
-        For i = 0 To iItemCount - 1
-            VideoId = CartView(i).Item(2)
-            Qty = CartView(i).Item(5)
-            ''Insert Values into Order Detail.
-            strSQL = "Insert Into OrderDetail(OrderId,VideoId,Qty) Values(@OrderId,@VideoId,@Qty)"
+            objConnect.Open()
+            strSQL = "Insert Into Orders Values(@OrderId,@OrderDate,@CustId," & CType(icount, String) & "," & CType(Total, String) & ")"
             objNewCommand = New SqlCommand(strSQL, objConnect)
             objNewCommand.Parameters.Add(New SqlParameter("@OrderId", OrderId))
-            objNewCommand.Parameters.Add(New SqlParameter("@VideoId", VideoId))
-            objNewCommand.Parameters.Add(New SqlParameter("@Qty", Qty))
+            objNewCommand.Parameters.Add(New SqlParameter("@OrderDate", CStr(Now)))
+            objNewCommand.Parameters.Add(New SqlParameter("@CustId", CustId))
             objNewCommand.ExecuteNonQuery()
             objNewCommand = Nothing
+            objConnect.Close()
+            objConnect.Open()
 
-        Next
+            ''Now, We will take each item from the Session object and Place an order for that Item.
+            Dim VideoId As String
 
-        objConnect.Close()
+            For i = 0 To iItemCount - 1
+                VideoId = CartView(i).Item(2)
+                Qty = CartView(i).Item(5)
+                ''Insert Values into Order Detail.
+                strSQL = "Insert Into OrderDetail(OrderId,VideoId,Qty) Values(@OrderId,@VideoId,@Qty)"
+                objNewCommand = New SqlCommand(strSQL, objConnect)
+                objNewCommand.Parameters.Add(New SqlParameter("@OrderId", OrderId))
+                objNewCommand.Parameters.Add(New SqlParameter("@VideoId", VideoId))
+                objNewCommand.Parameters.Add(New SqlParameter("@Qty", Qty))
+                objNewCommand.ExecuteNonQuery()
+                objNewCommand = Nothing
 
+            Next
+
+            objConnect.Close()
+        End SyncLock
+        ' The cart is ordered: empty it, so that another click cannot order it again.
+        Cart.Clear()
+        BindGrid()
 
     End Sub
 
