@@ -22,8 +22,8 @@ Public Class FrmSearch
     End Sub
 
     ''' <summary>
-    ''' Holds 11 IDs, at indices 0 to 10. It is shared and reused by every order, so only the first
-    ''' count entries passed to SetSelectedMovies belong to the current order.
+    ''' Sized to the selected rows each time an order is placed. It is shared and reused by every
+    ''' order.
     ''' </summary>
     Public Shared ArrayMovieID(10) As String
     Private Sub CmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdExit.Click
@@ -49,6 +49,7 @@ Public Class FrmSearch
         Else
             ObjPlaceOrder = New FrmOrder
             ObjPlaceOrder.SetRegistrationID(StrRegistrationID)
+            ReDim ArrayMovieID(NumberOfSelectedMovies - 1)
             For Index = 0 To NumberOfSelectedMovies - 1
                 ' An item's Text is its first column, the movie ID.
                 ArrayMovieID(Index) = SelectedMovie(Index).Text
