@@ -89,11 +89,11 @@ Public Class App1Tests
     <Fact>
     Public Sub SignInChecksTheCustomerId()
         Dim Id As String = CStr(Db("INSERT INTO Customer (FirstName, LastName) VALUES (@p0, @p0); SELECT MAX(CustID) FROM Customer", "Sign"))
-        For Each Text As String In {"", "abc", "99999", Id}
+        For Each Text As String In {"", "abc", "1.5", "99999", Id}
             Main.TxtCustomerID.Text = Text
             Main.CmdRegCustomer.PerformClick()
         Next
-        Assert.Equal({"Please enter your ID.", "Invalid CustomerID", "Invalid CustomerID"}, MsgBoxes.Texts)
+        Assert.Equal({"Please enter your ID.", "Invalid CustomerID", "Invalid CustomerID", "Invalid CustomerID"}, MsgBoxes.Texts)
         Assert.True(App1.FrmMain.ObjSearch.Visible)
     End Sub
 

@@ -27,8 +27,8 @@ Public Class FrmMain
             ' after both checks pass.
             ObjSearch = New FrmSearch
 
-            ' Non-numeric text is rejected before any database call.
-            If IsNumeric(TxtCustomerID.Text) = True Then
+            ' Text that is not a whole number is rejected before any database call.
+            If Integer.TryParse(TxtCustomerID.Text, 0) = True Then
                 If IsCustomerIDValid(TxtCustomerID.Text) = True Then
                     ObjSearch.SetRegistrationID(TxtCustomerID.Text)
                     ObjSearch.Show()
@@ -55,11 +55,13 @@ Public Class FrmMain
         ObjConnection.Open()
         ObjCommand = New SqlCommand(StrSelection, ObjConnection)
         ObjCommand.Parameters.AddWithValue("@CustID", custID)
-        RecordExists = CStr(ObjCommand.ExecuteScalar())
-
-        ObjConnection.Close()
-        ObjConnection.Dispose()
-        ObjCommand.Dispose()
+        Try
+            RecordExists = CStr(ObjCommand.ExecuteScalar())
+        Finally
+            ObjConnection.Close()
+            ObjConnection.Dispose()
+            ObjCommand.Dispose()
+        End Try
 
         ' Any count above zero passes, so duplicate CustID rows still validate.
         If CInt(RecordExists) > 0 Then
