@@ -155,8 +155,9 @@ Public Class StaffPagesTests
         PageTo(Page, ">" & OldOrder & "<")
         Assert.Matches(">" & OldOrder & "<.*>" & MovieB & "</td><td>Webtest Beta</td><td>3</td><td>7.50*<", Page.Html)
         Page.Post("CmdMoviesInDemand", "Movies in Demand")
-        Assert.Contains(">Webtest Alpha<", Page.Html)
-        Assert.DoesNotContain(">Webtest Beta<", Page.Html)
+        Dim InDemand As String = AllPages(Page)
+        Assert.Contains(">Webtest Alpha<", InDemand)
+        Assert.DoesNotContain(">Webtest Beta<", InDemand)
         Assert.Contains(">Webtest<", Page.Post("CmdFrequentCustDetails", "Frequent Customers"))
     End Sub
 End Class
@@ -176,6 +177,13 @@ Public Class CustomerPagesTests
 
     <Fact>
     Public Sub ShowAllAndSearchByEachKind()
+        ' Eleven movies found by one search fill two pages, and Show All has two or more: each
+        ' search starts again from its first page.
+        Db("INSERT INTO Actor VALUES (@p0, @p1, @p2, NULL, NULL)", "AW3", "Pia", "Page")
+        For i As Integer = 1 To 11
+            Db("INSERT INTO Movie VALUES (@p0, @p1, @p2, (SELECT ProdID FROM Movie WHERE MovID = @p3), 90, NULL, NULL, 2002); INSERT INTO ActorMovie VALUES (@p4, @p0); INSERT INTO Video VALUES (@p5, @p0, @p6, 1)",
+               NextId("Movie", "MovID"), "Paging " & i, "DW2", MovieB, "AW3", NextId("Video", "VideoID"), "DVD")
+        Next
         Dim Page As New Web(Root & "Search.WebForm1.aspx")
         Page.Post("CmdShowAllRecords", "Show All Records")
         Dim All As String = AllPages(Page)
@@ -186,12 +194,6 @@ Public Class CustomerPagesTests
             Page.Post("lstSearch", Searches(i), "txtSearch", Searches(i + 1), "CmdSearch", "Search")
             Assert.Contains(">Webtest Alpha<", Page.Html)
             Assert.DoesNotContain(">Webtest Beta<", Page.Html)
-        Next
-        ' Eleven movies found by one search fill two pages; the second shows the one left over.
-        Db("INSERT INTO Actor VALUES (@p0, @p1, @p2, NULL, NULL)", "AW3", "Pia", "Page")
-        For i As Integer = 1 To 11
-            Db("INSERT INTO Movie VALUES (@p0, @p1, @p2, (SELECT ProdID FROM Movie WHERE MovID = @p3), 90, NULL, NULL, 2002); INSERT INTO ActorMovie VALUES (@p4, @p0); INSERT INTO Video VALUES (@p5, @p0, @p6, 1)",
-               NextId("Movie", "MovID"), "Paging " & i, "DW2", MovieB, "AW3", NextId("Video", "VideoID"), "DVD")
         Next
         Page.Post("lstSearch", "Movie", "txtSearch", "Paging", "CmdSearch", "Search")
         Dim Found As String = AllPages(Page)

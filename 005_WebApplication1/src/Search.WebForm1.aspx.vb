@@ -133,6 +133,8 @@ Public Class Search
         da.Fill(ds)
         DataGrid1.DataSource = ds
         Session("Movies") = ds
+        ' A new search shows its first page, whichever page the grid was on.
+        DataGrid1.CurrentPageIndex = 0
         DataGrid1.DataBind()
 
     End Sub
