@@ -11,10 +11,12 @@ Public Class AdminTests
         Main.Show()
     End Sub
 
-    ''' <summary>Searches Table by Field in a new edit/delete window and returns the window.</summary>
-    Private Function Search(ByVal Table As String, ByVal Field As String, ByVal Text As String) As FrmUpdateDelete
-        Main.MitmUpdateDelete.PerformClick()
-        Dim Ud As FrmUpdateDelete = FrmMainAdmin.ObjUpdateDelete
+    ''' <summary>Searches Table by Field in Ud, or in a new edit/delete window, and returns the window.</summary>
+    Private Function Search(ByVal Table As String, ByVal Field As String, ByVal Text As String, Optional ByVal Ud As FrmUpdateDelete = Nothing) As FrmUpdateDelete
+        If Ud Is Nothing Then
+            Main.MitmUpdateDelete.PerformClick()
+            Ud = FrmMainAdmin.ObjUpdateDelete
+        End If
         Ud.CmbSearchIn.SelectedItem = Table
         Ud.CmbSearchBy.SelectedItem = Field
         Ud.TxtSearchText.Text = Text
@@ -47,41 +49,75 @@ Public Class AdminTests
         Return CInt(Db("SELECT COUNT(*) FROM " & Table & " WHERE " & Key & " = @p0", Id)) > 0
     End Function
 
+    ''' <summary>Runs Job with a day-first date order, as on a machine set to British dates.</summary>
+    Private Shared Sub DayFirst(ByVal Job As Action)
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Job()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
+
+    ''' <summary>Types Text into Box key by key, as the keyboard does, so that the box's own limits apply.</summary>
+    Private Shared Sub TypeInto(ByVal Box As TextBox, ByVal Text As String)
+        Dim WndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each Key As Char In Text
+            WndProc.Invoke(Box, New Object() {Message.Create(Box.Handle, &H102, New IntPtr(AscW(Key)), IntPtr.Zero)})
+        Next
+    End Sub
+
     <Fact>
     Public Sub ActorIsAddedFoundUpdatedAndDeleted()
-        Main.MitmActor.PerformClick()
-        With FrmMainAdmin.ObjActor
-            .TxtActorID.Text = "A0101"
-            .TxtFName.Text = "Greta"
-            .TxtLName.Text = "Garbolt"
-            .CmdSubmit.PerformClick()
-        End With
-        Assert.Contains("The record has been added.", MsgBoxes.Texts)
-        Dim Ud As FrmUpdateDelete = FindEach("Actor", "A0101", "Actor Id=A0101", "First Name=gret", "Last Name=Garb")
-        Dim Frm As FrmInsertActor = OpenForUpdate(Of FrmInsertActor)(Ud)
-        Assert.Equal("Greta", Frm.TxtFName.Text)
-        Frm.TxtFName.Text = "Gretel"
-        Frm.CmdSubmit.PerformClick()
-        Assert.Equal("Gretel", Db("SELECT FirstName FROM Actor WHERE ActorID = @p0", "A0101"))
-        Assert.False(DeleteFound(Ud, "Actor", "ActorID", "A0101"))
+        DayFirst(Sub()
+                     Main.MitmActor.PerformClick()
+                     With FrmMainAdmin.ObjActor
+                         .TxtActorID.Text = "A0101"
+                         .TxtFName.Text = "Greta"
+                         .TxtLName.Text = "Garbolt"
+                         .DtpDOB.Value = #3/7/1975#
+                         .CmdSubmit.PerformClick()
+                     End With
+                     Assert.Contains("The record has been added.", MsgBoxes.Texts)
+                     Assert.Equal(#3/7/1975#, Db("SELECT DOB FROM Actor WHERE ActorID = @p0", "A0101"))
+                     Dim Ud As FrmUpdateDelete = FindEach("Actor", "A0101", "Actor Id=A0101", "First Name=gret", "Last Name=Garb")
+                     Dim Frm As FrmInsertActor = OpenForUpdate(Of FrmInsertActor)(Ud)
+                     Assert.Equal("Greta", Frm.TxtFName.Text)
+                     Frm.TxtFName.Text = "Gretel"
+                     Frm.DtpDOB.Value = #8/9/1976#
+                     Frm.CmdSubmit.PerformClick()
+                     Assert.Equal("Gretel", Db("SELECT FirstName FROM Actor WHERE ActorID = @p0", "A0101"))
+                     Assert.Equal(#8/9/1976#, Db("SELECT DOB FROM Actor WHERE ActorID = @p0", "A0101"))
+                     Assert.False(DeleteFound(Ud, "Actor", "ActorID", "A0101"))
+                 End Sub)
     End Sub
 
     <Fact>
     Public Sub DirectorIsAddedFoundUpdatedAndDeleted()
-        Main.MitmDirector.PerformClick()
-        With FrmMainAdmin.ObjDirector
-            .TxtDirectorID.Text = "D0101"
-            .TxtFName.Text = "Ingmar"
-            .TxtLName.Text = "Bergen"
-            .CmdSubmit.PerformClick()
-        End With
-        Dim Ud As FrmUpdateDelete = FindEach("Director", "D0101", "Director Id=D0101", "First Name=Ingm", "Last Name=berg")
-        Dim Frm As FrmInsertDirector = OpenForUpdate(Of FrmInsertDirector)(Ud)
-        Assert.Equal("Bergen", Frm.TxtLName.Text)
-        Frm.TxtLName.Text = "Bergman"
-        Frm.CmdSubmit.PerformClick()
-        Assert.Equal("Bergman", Db("SELECT LastName FROM Director WHERE DirID = @p0", "D0101"))
-        Assert.False(DeleteFound(Ud, "Director", "DirID", "D0101"))
+        DayFirst(Sub()
+                     Main.MitmDirector.PerformClick()
+                     Dim Shown As String
+                     With FrmMainAdmin.ObjDirector
+                         TypeInto(.TxtDirectorID, "D01019")
+                         Shown = .TxtDirectorID.Text
+                         .TxtFName.Text = "Ingmar"
+                         .TxtLName.Text = "Bergen"
+                         .DtpDOB.Value = #3/7/1975#
+                         .CmdSubmit.PerformClick()
+                     End With
+                     Assert.Equal(Shown, Db("SELECT DirID FROM Director WHERE LastName = @p0", "Bergen"))
+                     Assert.Equal(#3/7/1975#, Db("SELECT DOB FROM Director WHERE DirID = @p0", "D0101"))
+                     Dim Ud As FrmUpdateDelete = FindEach("Director", "D0101", "Director Id=D0101", "First Name=Ingm", "Last Name=berg")
+                     Dim Frm As FrmInsertDirector = OpenForUpdate(Of FrmInsertDirector)(Ud)
+                     Assert.Equal("Bergen", Frm.TxtLName.Text)
+                     Frm.TxtLName.Text = "Bergman"
+                     Frm.DtpDOB.Value = #8/9/1976#
+                     Frm.CmdSubmit.PerformClick()
+                     Assert.Equal("Bergman", Db("SELECT LastName FROM Director WHERE DirID = @p0", "D0101"))
+                     Assert.Equal(#8/9/1976#, Db("SELECT DOB FROM Director WHERE DirID = @p0", "D0101"))
+                     Assert.False(DeleteFound(Ud, "Director", "DirID", "D0101"))
+                 End Sub)
     End Sub
 
     <Fact>
@@ -124,6 +160,11 @@ Public Class AdminTests
         Dim Ud As FrmUpdateDelete = FindEach("Movie", Id, "Movie Id=" & Id, "Movie Title=persona g", "Release Year=1966", "Category=noir")
         Dim Frm As FrmInsertMovie = OpenForUpdate(Of FrmInsertMovie)(Ud)
         Assert.Equal("85", Frm.TxtDuration.Text)
+        MsgBoxes.Texts.Clear()
+        Frm.TxtDuration.Text = "83 min"
+        Frm.CmdSubmit.PerformClick()
+        Assert.Single(MsgBoxes.Texts)
+        Assert.True(Frm.Visible)
         Frm.TxtDuration.Text = "83"
         Frm.CmdSubmit.PerformClick()
         Assert.Equal(83, Db("SELECT Duration FROM Movie WHERE MovID = @p0", Id))
@@ -138,6 +179,10 @@ Public Class AdminTests
             .TxtVideoID.Text = Id
             .TxtMovieID.Text = "M001"
             .TxtFormat.Text = "BETA"
+            .TxtPrice.Text = "$4.50"
+            .CmdSubmit.PerformClick()
+            Assert.Single(MsgBoxes.Texts)
+            Assert.True(.Visible)
             .TxtPrice.Text = "4.5"
             .CmdSubmit.PerformClick()
         End With
@@ -151,33 +196,49 @@ Public Class AdminTests
 
     <Fact>
     Public Sub CustomerIsAddedFoundUpdatedAndDeleted()
-        Main.MitmCustomer.PerformClick()
-        With FrmMainAdmin.ObjCustomer
-            .TxtFName.Text = "Oskar"
-            .TxtLName.Text = "Mattsson"
-            .TxtAddress.Text = "2 Elm Rd"
-            .TxtState.Text = "Vermland"
-            .TxtCCNumber.Text = "4000111122223333"
-            .DtpCCValidUpto.Value = Now.AddYears(2)
-            .CmdSubmitReg.PerformClick()
-        End With
-        Assert.Contains("The record has been added", MsgBoxes.Texts)
-        Dim Id As String = CStr(Db("SELECT CustID FROM Customer WHERE LastName = @p0", "Mattsson"))
-        Dim Ud As FrmUpdateDelete = FindEach("Customer", Id, "Customer Id=" & Id, "First Name=osk", "Last Name=Matts", "State=Vermland")
-        Dim Frm As FrmInsertCustomer = OpenForUpdate(Of FrmInsertCustomer)(Ud)
-        Assert.Equal("4000111122223333", Frm.TxtCCNumber.Text)
-        Frm.TxtCity.Text = "Karlstad"
-        Frm.CmdSubmitReg.PerformClick()
-        Assert.Equal("Karlstad", Db("SELECT City FROM Customer WHERE CustID = @p0", Id))
-        Assert.False(DeleteFound(Ud, "Customer", "CustID", Id))
+        DayFirst(Sub()
+                     Main.MitmCustomer.PerformClick()
+                     Dim Phone As String
+                     With FrmMainAdmin.ObjCustomer
+                         .TxtFName.Text = "Oskar"
+                         .TxtLName.Text = "Mattsson"
+                         .TxtAddress.Text = "2 Elm Rd"
+                         .TxtState.Text = "Vermland"
+                         TypeInto(.TxtPhone, "054-123 45 67")
+                         Phone = .TxtPhone.Text
+                         .TxtCCNumber.Text = "4000111122223333"
+                         .DtpCCValidUpto.Value = Now.AddYears(2)
+                         .DtpDOB.Value = #3/7/1975#
+                         .CmdSubmitReg.PerformClick()
+                     End With
+                     Assert.Contains("The record has been added", MsgBoxes.Texts)
+                     Dim Id As String = CStr(Db("SELECT CustID FROM Customer WHERE LastName = @p0", "Mattsson"))
+                     Assert.Equal(Phone, Db("SELECT Phone FROM Customer WHERE CustID = @p0", Id))
+                     Assert.Equal(#3/7/1975#, Db("SELECT DOB FROM Customer WHERE CustID = @p0", Id))
+                     Dim Ud As FrmUpdateDelete = FindEach("Customer", Id, "Customer Id=" & Id, "First Name=osk", "Last Name=Matts", "State=Vermland")
+                     Dim Frm As FrmInsertCustomer = OpenForUpdate(Of FrmInsertCustomer)(Ud)
+                     Assert.Equal("4000111122223333", Frm.TxtCCNumber.Text)
+                     Frm.TxtCity.Text = "Karlstad"
+                     Frm.DtpDOB.Value = #8/9/1976#
+                     Frm.CmdSubmitReg.PerformClick()
+                     Assert.Equal("Karlstad", Db("SELECT City FROM Customer WHERE CustID = @p0", Id))
+                     Assert.Equal(#8/9/1976#, Db("SELECT DOB FROM Customer WHERE CustID = @p0", Id))
+                     Assert.False(DeleteFound(Ud, "Customer", "CustID", Id))
+                 End Sub)
     End Sub
 
     <Fact>
-    Public Sub SearchWithoutMatchSaysSoAndUpdateNeedsASelection()
-        Dim Ud As FrmUpdateDelete = Search("Producer", "Name", "no such producer")
+    Public Sub FailedOrEmptySearchSaysSoAndLeavesNothingToUpdate()
+        Db("INSERT INTO Actor (ActorID, FirstName, LastName) VALUES (@p0, @p1, @p2)", "A0104", "Max", "Sydow")
+        Dim Ud As FrmUpdateDelete = FindEach("Actor", "A0104", "Actor Id=A0104")
+        Ud.LvwSearchResult.Items(0).Selected = True
+        Search("Customer", "Customer Id", "abc", Ud)
+        Ud.CmdUpdate.PerformClick()
+        Search("Producer", "Name", "no such producer", Ud)
         Ud.CmdUpdate.PerformClick()
         Ud.CmdDelete.PerformClick()
-        Assert.Equal({"Couldn't find this producer.", "You have not selected any records.", "You have not selected any records."}, MsgBoxes.Texts)
+        Assert.Contains("Number: 245", MsgBoxes.Texts(0))
+        Assert.Equal({"You have not selected any records.", "Couldn't find this producer.", "You have not selected any records.", "You have not selected any records."}, MsgBoxes.Texts.Skip(1))
     End Sub
 
     <Fact>
@@ -235,16 +296,20 @@ Public Class AdminTests
         Dim Recent As String() = Film(ProdID), Old As String() = Film(ProdID)
         Dim Frequent As Object = Customer("Quent")
         Dim Rare As Object = Customer("Rare")
+        Dim Sparse As Object = Db("INSERT INTO Customer (FirstName, LastName, Address) VALUES (@p0, @p0, @p0); SELECT MAX(CustID) FROM Customer", "Sparse")
         For i As Integer = 1 To 4
             Order("O020" & i, Frequent, Recent(1), 0)
             Order("O021" & i, Rare, Recent(1), 0)
+            Order("O022" & i, Sparse, Recent(1), 2)
         Next
         Order("O0205", Frequent, Old(1), 10)
+        Order("O0225", Sparse, Old(1), 10)
+        Db("INSERT INTO OrderDetail VALUES (@p0, @p1, @p2)", "O0201", Film(ProdID)(1), 1)
 
         Dim Sales As String() = Report(Main.MitmDailySales)
         Assert.Subset(New HashSet(Of String)(Sales), New HashSet(Of String)({"O0201", "O0204", "O0211"}))
         Assert.DoesNotContain("O0205", Sales)
-        Dim Total As Double = FrmMainAdmin.ObjReport.LvwReport.Items.Cast(Of ListViewItem).Sum(Function(Row) CDbl(Row.SubItems(5).Text))
+        Dim Total As Double = FrmMainAdmin.ObjReport.LvwReport.Items.Cast(Of ListViewItem).GroupBy(Function(Row) Row.Text).Sum(Function(Rows) CDbl(Rows.First().SubItems(5).Text))
         Assert.Equal(Total, CDbl(FrmMainAdmin.ObjReport.TxtTotalAmountSale.Text))
 
         Dim InDemand As String() = Report(Main.MitmMoviesInDemand)
@@ -253,6 +318,7 @@ Public Class AdminTests
 
         Dim Customers As String() = Report(Main.MitmCustDetails)
         Assert.Contains(CStr(Frequent), Customers)
+        Assert.Contains(CStr(Sparse), Customers)
         Assert.DoesNotContain(CStr(Rare), Customers)
         Assert.Empty(MsgBoxes.Texts)
     End Sub

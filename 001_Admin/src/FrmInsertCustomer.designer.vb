@@ -128,7 +128,7 @@ Partial Class FrmInsertCustomer
         'TxtPhone
         '
         Me.TxtPhone.Location = New System.Drawing.Point(106, 190)
-        Me.TxtPhone.MaxLength = 15
+        Me.TxtPhone.MaxLength = 10
         Me.TxtPhone.Name = "TxtPhone"
         Me.TxtPhone.Size = New System.Drawing.Size(120, 21)
         Me.TxtPhone.TabIndex = 99

@@ -41,7 +41,7 @@ Public Class FrmInsertCustomer
         ElseIf TxtCCNumber.Text.Trim.Length <> 16 Then
             MessageBox.Show("Invalid credit card number. Please re-enter the credit card number.", "Message Box", MessageBoxButtons.OK)
             TxtCCNumber.Focus()
-        ElseIf DtpCCValidUpto.Text < Now Then
+        ElseIf DtpCCValidUpto.Value.Date < Today Then
             MessageBox.Show("Invalid date")
             DtpCCValidUpto.Focus()
 
@@ -80,11 +80,11 @@ Public Class FrmInsertCustomer
                 SqlDataAdapter1.UpdateCommand.Parameters.Add(New SqlParameter("@EMail", SqlDbType.VarChar, 50, "EMail"))
                 SqlDataAdapter1.UpdateCommand.Parameters(7).Value = TxtEmail.Text
                 SqlDataAdapter1.UpdateCommand.Parameters.Add(New SqlParameter("@DOB", SqlDbType.DateTime, 8, "DOB"))
-                SqlDataAdapter1.UpdateCommand.Parameters(8).Value = DtpDOB.Text
+                SqlDataAdapter1.UpdateCommand.Parameters(8).Value = DtpDOB.Value.Date
                 SqlDataAdapter1.UpdateCommand.Parameters.Add(New SqlParameter("@CreditCardNum", SqlDbType.VarChar, 16, "CreditCardNum"))
-                SqlDataAdapter1.UpdateCommand.Parameters(9).Value = TxtCCNumber.Text
+                SqlDataAdapter1.UpdateCommand.Parameters(9).Value = TxtCCNumber.Text.Trim
                 SqlDataAdapter1.UpdateCommand.Parameters.Add(New SqlParameter("@CreditCardValidUpto", SqlDbType.DateTime, 8, "CreditCardValidUpto"))
-                SqlDataAdapter1.UpdateCommand.Parameters(10).Value = DtpCCValidUpto.Text
+                SqlDataAdapter1.UpdateCommand.Parameters(10).Value = DtpCCValidUpto.Value.Date
                 ' @CustID is added last, at index 11, and is only referenced by name in the WHERE
                 ' clause.
                 SqlDataAdapter1.UpdateCommand.Parameters.AddWithValue("@CustID", StrIDToUpdate)
@@ -142,11 +142,11 @@ Public Class FrmInsertCustomer
                 SqlDataAdapter1.InsertCommand.Parameters.Add(New SqlParameter("@EMail", SqlDbType.VarChar, 50, "EMail"))
                 SqlDataAdapter1.InsertCommand.Parameters(7).Value = TxtEmail.Text
                 SqlDataAdapter1.InsertCommand.Parameters.Add(New SqlParameter("@DOB", SqlDbType.DateTime, 8, "DOB"))
-                SqlDataAdapter1.InsertCommand.Parameters(8).Value = DtpDOB.Text
+                SqlDataAdapter1.InsertCommand.Parameters(8).Value = DtpDOB.Value.Date
                 SqlDataAdapter1.InsertCommand.Parameters.Add(New SqlParameter("@CreditCardNum", SqlDbType.VarChar, 16, "CreditCardNum"))
-                SqlDataAdapter1.InsertCommand.Parameters(9).Value = TxtCCNumber.Text
+                SqlDataAdapter1.InsertCommand.Parameters(9).Value = TxtCCNumber.Text.Trim
                 SqlDataAdapter1.InsertCommand.Parameters.Add(New SqlParameter("@CreditCardValidUpto", SqlDbType.DateTime, 8, "CreditCardValidUpto"))
-                SqlDataAdapter1.InsertCommand.Parameters(10).Value = DtpCCValidUpto.Text
+                SqlDataAdapter1.InsertCommand.Parameters(10).Value = DtpCCValidUpto.Value.Date
 
                 Try
                     SqlConnection1.Open()
@@ -187,8 +187,8 @@ Public Class FrmInsertCustomer
 
 
     Private Sub FrmInsertCustomer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The custom format drops the time part. The picker text, which is both compared and
-        ' saved, then holds only a date, e.g. "03/15/1990".
+        ' The custom format shows only the date, e.g. "03/15/1990". The date of each picker's
+        ' Value is what is compared and saved.
         DtpDOB.Format = DateTimePickerFormat.Custom
         DtpDOB.CustomFormat = "MM/dd/yyyy"
         DtpCCValidUpto.Format = DateTimePickerFormat.Custom

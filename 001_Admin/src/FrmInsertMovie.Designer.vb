@@ -83,6 +83,7 @@ Partial Class FrmInsertMovie
         'TxtProducerID
         '
         Me.TxtProducerID.Location = New System.Drawing.Point(144, 112)
+        Me.TxtProducerID.MaxLength = 5
         Me.TxtProducerID.Name = "TxtProducerID"
         Me.TxtProducerID.Size = New System.Drawing.Size(144, 21)
         Me.TxtProducerID.TabIndex = 20
@@ -91,6 +92,7 @@ Partial Class FrmInsertMovie
         'TxtDirectorID
         '
         Me.TxtDirectorID.Location = New System.Drawing.Point(144, 78)
+        Me.TxtDirectorID.MaxLength = 5
         Me.TxtDirectorID.Name = "TxtDirectorID"
         Me.TxtDirectorID.Size = New System.Drawing.Size(144, 21)
         Me.TxtDirectorID.TabIndex = 19
@@ -107,6 +109,7 @@ Partial Class FrmInsertMovie
         'TxtMovieID
         '
         Me.TxtMovieID.Location = New System.Drawing.Point(144, 9)
+        Me.TxtMovieID.MaxLength = 5
         Me.TxtMovieID.Name = "TxtMovieID"
         Me.TxtMovieID.Size = New System.Drawing.Size(144, 21)
         Me.TxtMovieID.TabIndex = 17

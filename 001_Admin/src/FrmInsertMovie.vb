@@ -129,6 +129,14 @@ Partial Public Class FrmInsertMovie
                     ' for corrections.
                     SqlDataAdapter1.Dispose()
                     Exit Sub
+
+                Catch SysExcept As Exception
+                    ' A duration or year that is not a number fails to convert to its Int
+                    ' parameter here.
+                    MessageBox.Show(SysExcept.Message)
+                    SqlConnection1.Close()
+                    SqlDataAdapter1.Dispose()
+                    Exit Sub
                 End Try
 
                 MessageBox.Show("The record has been Updated")

@@ -60,6 +60,7 @@ Partial Class FrmInsertProducer
         'TxtProducerID
         '
         Me.TxtProducerID.Location = New System.Drawing.Point(125, 9)
+        Me.TxtProducerID.MaxLength = 5
         Me.TxtProducerID.Name = "TxtProducerID"
         Me.TxtProducerID.Size = New System.Drawing.Size(144, 21)
         Me.TxtProducerID.TabIndex = 14

@@ -55,8 +55,8 @@ Public Class FrmInsertProducer
 
             SqlDataAdapter1.UpdateCommand = UpddaterCommand
 
-            ' A value longer than the parameter Size is cut to that length before sending, so a
-            ' seven-character ID is saved as its first five.
+            ' A value longer than the parameter Size would be cut to that length before sending;
+            ' the ID box takes no more than five characters.
             SqlDataAdapter1.UpdateCommand.Parameters.Add(New SqlParameter("@ProdID", SqlDbType.VarChar, 5, "ProdID"))
             SqlDataAdapter1.UpdateCommand.Parameters(0).Value = TxtProducerID.Text
             SqlDataAdapter1.UpdateCommand.Parameters.Add(New SqlParameter("@Name", SqlDbType.VarChar, 25, "Name"))

@@ -75,6 +75,7 @@ Partial Public Class FrmInsertVideo
         'TxtMovieID
         '
         Me.TxtMovieID.Location = New System.Drawing.Point(115, 43)
+        Me.TxtMovieID.MaxLength = 5
         Me.TxtMovieID.Name = "TxtMovieID"
         Me.TxtMovieID.Size = New System.Drawing.Size(135, 21)
         Me.TxtMovieID.TabIndex = 18
@@ -83,6 +84,7 @@ Partial Public Class FrmInsertVideo
         'TxtVideoID
         '
         Me.TxtVideoID.Location = New System.Drawing.Point(115, 9)
+        Me.TxtVideoID.MaxLength = 5
         Me.TxtVideoID.Name = "TxtVideoID"
         Me.TxtVideoID.Size = New System.Drawing.Size(135, 21)
         Me.TxtVideoID.TabIndex = 17

@@ -79,9 +79,15 @@ Public Class FrmInsertVideo
                     SqlConnection1.Close()
                     SqlDataAdapter1.Dispose()
                     Exit Sub
+                Catch ex As Exception
+                    ' A price that is not a number fails to convert to the Money parameter here.
+                    MessageBox.Show(ex.Message)
+                    SqlConnection1.Close()
+                    SqlDataAdapter1.Dispose()
+                    Exit Sub
                 End Try
 
-                ' Reached only when the update raised no SqlException.
+                ' Reached only when the update raised no exception.
                 MessageBox.Show("The record has been Updated")
 
             Else 'You are adding a new record
@@ -111,6 +117,11 @@ Public Class FrmInsertVideo
                             "State: " & ex.State.ToString & ControlChars.Cr & "Class: " & ex.Class.ToString & ControlChars.Cr & _
                             "Server: " & ex.Server & ControlChars.Cr & "Message: " & ex.Message & ControlChars.Cr & _
                             "Procedure: " & ex.Procedure & ControlChars.Cr & "Line: " & ex.LineNumber.ToString)
+                    SqlConnection1.Close()
+                    SqlDataAdapter1.Dispose()
+                    Exit Sub
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                     SqlConnection1.Close()
                     SqlDataAdapter1.Dispose()
                     Exit Sub

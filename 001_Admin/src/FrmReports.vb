@@ -71,7 +71,8 @@ Public Class FrmReports
                 SqlDataAdapter1.Fill(DsDataSet, "CustomerReport")
                 Dim arrItems() As String
                 For Each DR In DsDataSet.Tables("CustomerReport").Rows
-                    arrItems = New String() {DR("CustID"), DR("FirstName"), DR("LastName"), DR("Address"), DR("City"), DR("State"), DR("Zip"), DR("Phone"), DR("Email"), DR("DOB")}
+                    ' The optional fields may be empty; "" & turns a DBNull into "".
+                    arrItems = New String() {DR("CustID"), DR("FirstName"), DR("LastName"), DR("Address"), "" & DR("City"), "" & DR("State"), "" & DR("Zip"), "" & DR("Phone"), "" & DR("Email"), "" & DR("DOB")}
                     LvwReport.Items.Add(New ListViewItem(arrItems))
                 Next
             ElseIf IntReportType = 1 Then
@@ -143,10 +144,14 @@ Public Class FrmReports
                 SqlDataAdapter1.Fill(DsDataSet, "SalesReport")
 
                 Dim arrItems() As String
+                Dim strLastOrderID As String = ""
                 For Each dr In DsDataSet.Tables("SalesReport").Rows
                     arrItems = New String() {dr(0), dr(1), dr(2), dr(3), dr(4), dr(5)}
                     LvwReport.Items.Add(New ListViewItem(arrItems))
-                    dblTotalAmount += dr(5)
+                    ' An order of several movies has a row for each, next to each other by OrderID;
+                    ' its value counts once.
+                    If dr(0) <> strLastOrderID Then dblTotalAmount += dr(5)
+                    strLastOrderID = dr(0)
                 Next
                 TxtTotalAmountSale.Text = dblTotalAmount
 

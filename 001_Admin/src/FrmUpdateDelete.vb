@@ -221,9 +221,26 @@ Public Class FrmUpdateDelete
         SqlDataAdapter1.SelectCommand = command
         SqlDataAdapter1.SelectCommand.CommandText = StrNot
         ' The connection is opened explicitly, so Fill leaves it open. It is closed at the end of
-        ' this method.
-        SqlConnection1.Open()
-        SqlDataAdapter1.Fill(DataSet1, "SearchResultAdmin")
+        ' this method, or here when the search fails.
+        Try
+            SqlConnection1.Open()
+            SqlDataAdapter1.Fill(DataSet1, "SearchResultAdmin")
+        Catch ex As System.Data.SqlClient.SqlException
+            MessageBox.Show("Source: " & ex.Source & Chr(13) & _
+                "Number: " & ex.Number.ToString() & Chr(13) & _
+                "State: " & ex.State.ToString() & Chr(13) & _
+                "Class: " & ex.Class.ToString() & Chr(13) & _
+                "Server: " & ex.Server & Chr(13) & _
+                "Message: " & ex.Message & Chr(13) & _
+                "Procedure: " & ex.Procedure & Chr(13) & _
+                "Line: " & ex.LineNumber.ToString())
+            ' Result already names the table searched for, so the rows of an earlier search
+            ' must not stay for Update and Delete to take.
+            LvwSearchResult.Items.Clear()
+            SqlConnection1.Close()
+            SqlDataAdapter1.Dispose()
+            Exit Sub
+        End Try
 
         ' Both the rows and the columns are cleared, because each table has a different column
         ' count.
@@ -541,7 +558,7 @@ Public Class FrmUpdateDelete
             MessageBox.Show(StrTmp)
         End If
 
-        ' An exception in Open or Fill leaves this point unreached.
+        ' A failed Open or Fill leaves through the Catch above and does not reach this point.
         SqlConnection1.Close()
         SqlDataAdapter1.Dispose()
     End Sub

@@ -87,6 +87,7 @@ Partial Class FrmInsertActor
         'TxtActorID
         '
         Me.TxtActorID.Location = New System.Drawing.Point(144, 9)
+        Me.TxtActorID.MaxLength = 5
         Me.TxtActorID.Name = "TxtActorID"
         Me.TxtActorID.Size = New System.Drawing.Size(120, 21)
         Me.TxtActorID.TabIndex = 5

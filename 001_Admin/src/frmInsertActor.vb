@@ -44,8 +44,8 @@ Public Class FrmInsertActor
 
     Private Sub FrmInsertActor_Load(ByVal sender As System.Object, _
                                     ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The custom format fixes what DtpDOB.Text looks like, for example 03/07/1975. Both the
-        ' INSERT and the UPDATE send that text as the DOB value.
+        ' The custom format shows the date alone, for example 03/07/1975. Both the INSERT and the
+        ' UPDATE send the date of the picker's Value as the DOB value.
         DtpDOB.Format = DateTimePickerFormat.Custom
         DtpDOB.CustomFormat = "MM/dd/yyyy"
 
@@ -129,8 +129,7 @@ Public Class FrmInsertActor
             TxtActorID.DataBindings.Add(New Binding("Text", ResultSet, "Result.ActorID"))
             TxtFName.DataBindings.Add(New Binding("Text", ResultSet, "Result.FirstName"))
             TxtLName.DataBindings.Add(New Binding("Text", ResultSet, "Result.LastName"))
-            ' DOB is bound to the picker's Value; Submit reads back its Text, the MM/dd/yyyy form
-            ' set above.
+            ' DOB is bound to the picker's Value; Submit reads back the date of that Value.
             DtpDOB.DataBindings.Add(New Binding("Value", ResultSet, "Result.DOB"))
             TxtBackground.DataBindings.Add(New Binding("Text", ResultSet, "Result.Background"))
 
@@ -216,15 +215,15 @@ Public Class FrmInsertActor
                                                    "LastName"))
             'Associate this parameter with the value entered by the user,
             SqlDataAdapter1.InsertCommand.Parameters(2).Value = TxtLName.Text
-            ' The Text value is a string in the MM/dd/yyyy format set on load, and the DateTime
-            ' parameter receives that string.
+            ' The DateTime parameter receives the picker's date, not its text, which the machine's
+            ' date order would read differently.
             SqlDataAdapter1.InsertCommand.Parameters.Add( _
                                  New SqlParameter("@DOB", _
                                                    SqlDbType.DateTime, _
                                                    8, _
                                                    "DOB"))
             'Associate this parameter with the value entered by the user,
-            SqlDataAdapter1.InsertCommand.Parameters(3).Value = DtpDOB.Text
+            SqlDataAdapter1.InsertCommand.Parameters(3).Value = DtpDOB.Value.Date
 
             SqlDataAdapter1.InsertCommand.Parameters.Add( _
                                  New SqlParameter("@Background", _
@@ -322,7 +321,7 @@ Public Class FrmInsertActor
             8, _
             "DOB"))
 
-            SqlDataAdapter1.UpdateCommand.Parameters(3).Value = DtpDOB.Text
+            SqlDataAdapter1.UpdateCommand.Parameters(3).Value = DtpDOB.Value.Date
 
             SqlDataAdapter1.UpdateCommand.Parameters.Add( _
             New SqlClient.SqlParameter("@Background", _

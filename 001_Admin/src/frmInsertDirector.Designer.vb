@@ -88,6 +88,7 @@ Partial Class FrmInsertDirector
         'TxtDirectorID
         '
         Me.TxtDirectorID.Location = New System.Drawing.Point(144, 9)
+        Me.TxtDirectorID.MaxLength = 5
         Me.TxtDirectorID.Name = "TxtDirectorID"
         Me.TxtDirectorID.Size = New System.Drawing.Size(120, 21)
         Me.TxtDirectorID.TabIndex = 17

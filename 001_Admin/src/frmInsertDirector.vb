@@ -63,9 +63,9 @@ Public Class FrmInsertDirector
                 SqlDataAdapter1.UpdateCommand.Parameters(2).Value = TxtLName.Text
                 SqlDataAdapter1.UpdateCommand.Parameters.Add(New _
                    SqlParameter("@DOB", SqlDbType.DateTime, 8, "DOB"))
-                ' Sends the picker's text, which is in the MM/dd/yyyy form set in Load. Changing
-                ' that format changes the string given to the DOB parameter.
-                SqlDataAdapter1.UpdateCommand.Parameters(3).Value = DtpDOB.Text
+                ' Sends the picker's date, not its text, which the machine's date order would
+                ' read differently.
+                SqlDataAdapter1.UpdateCommand.Parameters(3).Value = DtpDOB.Value.Date
                 SqlDataAdapter1.UpdateCommand.Parameters.Add(New _
                    SqlParameter("@Background", SqlDbType.VarChar, 255, "Background"))
                 SqlDataAdapter1.UpdateCommand.Parameters(4).Value = TxtBackground.Text
@@ -103,7 +103,7 @@ Public Class FrmInsertDirector
                 SqlDataAdapter1.InsertCommand.Parameters(2).Value = TxtLName.Text
                 SqlDataAdapter1.InsertCommand.Parameters.Add(New _
                    SqlParameter("@DOB", SqlDbType.DateTime, 8, "DOB"))
-                SqlDataAdapter1.InsertCommand.Parameters(3).Value = DtpDOB.Text
+                SqlDataAdapter1.InsertCommand.Parameters(3).Value = DtpDOB.Value.Date
                 SqlDataAdapter1.InsertCommand.Parameters.Add(New _
                    SqlParameter("@Background", SqlDbType.VarChar, 255, "Background"))
                 SqlDataAdapter1.InsertCommand.Parameters(4).Value = TxtBackground.Text
