@@ -49,17 +49,6 @@ Public Class AdminTests
         Return CInt(Db("SELECT COUNT(*) FROM " & Table & " WHERE " & Key & " = @p0", Id)) > 0
     End Function
 
-    ''' <summary>Runs Job with a day-first date order, as on a machine set to British dates.</summary>
-    Private Shared Sub DayFirst(ByVal Job As Action)
-        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
-        Try
-            Job()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = Culture
-        End Try
-    End Sub
-
     ''' <summary>Types Text into Box key by key, as the keyboard does, so that the box's own limits apply.</summary>
     Private Shared Sub TypeInto(ByVal Box As TextBox, ByVal Text As String)
         Dim WndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)

@@ -143,18 +143,14 @@ Public Class App1Tests
             Movies.Add(AddMovie("Adieu " & i, {"A0302"}, 1.1D))
         Next
         Dim Id As String = SignIn("Adieu")
-        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            PlaceOrder("Adieu")
-            Dim Order As App1.FrmOrder = App1.FrmSearch.ObjPlaceOrder
-            Assert.Equal(Movies.OrderBy(Function(Film) Film), Order.LvwItemsOrdered.Items.Cast(Of ListViewItem).Select(Function(Item) Item.Text).OrderBy(Function(Film) Film))
-            Dim Total As Double = CDbl(Order.TxtTotalAmount.Text)
-            Order.CmdOrderNow.PerformClick()
-            Assert.Equal(Total, CDbl(Db("SELECT OrderValue FROM Orders WHERE CustID = @p0", Id)), 2)
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = Culture
-        End Try
+        DayFirst(Sub()
+                     PlaceOrder("Adieu")
+                     Dim Order As App1.FrmOrder = App1.FrmSearch.ObjPlaceOrder
+                     Assert.Equal(Movies.OrderBy(Function(Film) Film), Order.LvwItemsOrdered.Items.Cast(Of ListViewItem).Select(Function(Item) Item.Text).OrderBy(Function(Film) Film))
+                     Dim Total As Double = CDbl(Order.TxtTotalAmount.Text)
+                     Order.CmdOrderNow.PerformClick()
+                     Assert.Equal(Total, CDbl(Db("SELECT OrderValue FROM Orders WHERE CustID = @p0", Id)), 2)
+                 End Sub, "de-DE")
         Assert.Equal(12, CInt(Db("SELECT COUNT(*) FROM OrderDetail d, Orders o WHERE d.OrderID = o.OrderID AND CustID = @p0", Id)))
     End Sub
 

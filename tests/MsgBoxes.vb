@@ -45,4 +45,16 @@ Public MustInherit Class FormTests
             Frm.Close()
         Next
     End Sub
+
+    ''' <summary>Runs Job with a day-first date order, as on a machine set to British dates, or to the
+    ''' day-first culture named.</summary>
+    Protected Shared Sub DayFirst(ByVal Job As Action, Optional ByVal Name As String = "en-GB")
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Name)
+        Try
+            Job()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
 End Class
