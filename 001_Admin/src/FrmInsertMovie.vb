@@ -76,12 +76,12 @@ Partial Public Class FrmInsertMovie
             If StrIDToUpdate <> "" Then
 
                 'User clicked update
-                Dim SqlCommand1 As String = _
+                Dim StrSQL As String = _
                 "UPDATE Movie " & _
                 "SET MovID = @MovID, MovTitle = @MovTitle, DirID = @DirID, ProdID = @ProdID, Duration = @Duration, Description = @Description, Category = @Category, ReleaseYear = @ReleaseYear " & _
                 "WHERE MovID = @OldMovID"
 
-                Dim cmd As New SqlCommand(SqlCommand1, SqlConnection1)
+                Dim cmd As New SqlCommand(StrSQL, SqlConnection1)
 
                 SqlDataAdapter1.UpdateCommand = cmd
 
@@ -144,13 +144,13 @@ Partial Public Class FrmInsertMovie
             Else
 
                 'User clicked add
-                Dim SqlCommand1 As String = _
+                Dim StrSQL As String = _
                 "INSERT INTO Movie" & _
                 "(MovID, MovTitle, DirID, ProdID, Duration, Description, Category, ReleaseYear)" & _
                 " VALUES (@MovID, @MovTitle, @DirID, @ProdID, @Duration, @Description, @Category, @ReleaseYear); " & _
                 "SELECT MovID, MovTitle, DirID, ProdID, Duration, Description, Category, ReleaseYear FROM Movie WHERE (MovID = @MovID)"
 
-                Dim cmd As New SqlCommand(SqlCommand1, SqlConnection1)
+                Dim cmd As New SqlCommand(StrSQL, SqlConnection1)
                 SqlDataAdapter1.InsertCommand = cmd
                 SqlDataAdapter1.InsertCommand.Parameters.Add(New SqlParameter("@MovID", SqlDbType.VarChar, 5, "MovID"))
                 SqlDataAdapter1.InsertCommand.Parameters(0).Value = TxtMovieID.Text
@@ -232,18 +232,18 @@ Partial Public Class FrmInsertMovie
             ' @OldMovID.
             TxtMovieID.Enabled = False
 
-            Dim SqlCommand1 As String = _
+            Dim StrSQL As String = _
                 "SELECT MovID, MovTitle, DirID, ProdID, Duration, Description, Category, ReleaseYear " & _
                 "FROM Movie " & _
                 "WHERE MovID = @OldMovID"
 
-            Dim cmd As New SqlCommand(SqlCommand1, SqlConnection1)
+            Dim cmd As New SqlCommand(StrSQL, SqlConnection1)
             cmd.Parameters.Add(New SqlParameter("@OldMovID", SqlDbType.VarChar))
             cmd.Parameters(0).Value = StrIDToUpdate
             Dim MyDataSet As New DataSet
 
             SqlDataAdapter1.SelectCommand = cmd
-            SqlDataAdapter1.SelectCommand.CommandText = SqlCommand1
+            SqlDataAdapter1.SelectCommand.CommandText = StrSQL
 
             Try
                 'Fill

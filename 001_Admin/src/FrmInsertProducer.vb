@@ -51,9 +51,9 @@ Public Class FrmInsertProducer
             Dim StrUpSQLStatement As String = "UPDATE Producer SET ProdID = @ProdID, Name = @Name WHERE ProdID = @OldProdID"
             ' The row is located by the ID passed to SetUpdateID, so SET ProdID can rewrite the
             ' key itself.
-            Dim UpddaterCommand As SqlCommand = New SqlCommand(StrUpSQLStatement, SqlConnection1)
+            Dim UpdateCommand As SqlCommand = New SqlCommand(StrUpSQLStatement, SqlConnection1)
 
-            SqlDataAdapter1.UpdateCommand = UpddaterCommand
+            SqlDataAdapter1.UpdateCommand = UpdateCommand
 
             ' A value longer than the parameter Size would be cut to that length before sending;
             ' the ID box takes no more than five characters.

@@ -156,14 +156,14 @@ Public Class FrmInsertVideo
             SqlSelectCommand.Parameters.Add(New SqlClient.SqlParameter("@VideoID", SqlDbType.VarChar)).Value = StrIDToUpdate
 
             '   Step 2: Fill the result table(i.e. a dataset)
-            Dim DsFirstTickets As New DataSet
+            Dim DsVideo As New DataSet
             SqlDataAdapter1.SelectCommand = SqlSelectCommand '    This is common
             SqlDataAdapter1.SelectCommand.CommandText = StrSelectCommand '   This is common
             Try
                 SqlConnection1.Open()
                 ' The table name "Result" must match the prefix in the binding paths below. If no
                 ' row has this ID, the table is empty and the boxes stay blank.
-                SqlDataAdapter1.Fill(DsFirstTickets, "Result")
+                SqlDataAdapter1.Fill(DsVideo, "Result")
             Catch ex As SqlClient.SqlException
                 MessageBox.Show("Source: " & ex.Source & ControlChars.Cr & "Number: " & ex.Number.ToString & ControlChars.Cr & _
                         "State: " & ex.State.ToString & ControlChars.Cr & "Class: " & ex.Class.ToString & ControlChars.Cr & _
@@ -175,10 +175,10 @@ Public Class FrmInsertVideo
             End Try
 
             '   You can then data bind your controls to this dataset
-            TxtVideoID.DataBindings.Add(New Binding("Text", DsFirstTickets, "Result.VideoID"))
-            TxtMovieID.DataBindings.Add(New Binding("Text", DsFirstTickets, "Result.MovID"))
-            TxtFormat.DataBindings.Add(New Binding("Text", DsFirstTickets, "Result.Format"))
-            TxtPrice.DataBindings.Add(New Binding("Text", DsFirstTickets, "Result.Price"))
+            TxtVideoID.DataBindings.Add(New Binding("Text", DsVideo, "Result.VideoID"))
+            TxtMovieID.DataBindings.Add(New Binding("Text", DsVideo, "Result.MovID"))
+            TxtFormat.DataBindings.Add(New Binding("Text", DsVideo, "Result.Format"))
+            TxtPrice.DataBindings.Add(New Binding("Text", DsVideo, "Result.Price"))
             ' Fill leaves an already opened connection open, so it is closed here by hand.
             SqlConnection1.Close()
             SqlDataAdapter1.Dispose()

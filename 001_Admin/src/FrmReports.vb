@@ -36,10 +36,10 @@ Public Class FrmReports
         DsDataSet = New DataSet()
 
         Try
-            Dim dcBox1 As New ColumnHeader, dcBox2 As New ColumnHeader, dcBox3 As New ColumnHeader
-            Dim dcBox4 As New ColumnHeader, dcBox5 As New ColumnHeader, dcBox6 As New ColumnHeader
-            Dim dcBox7 As New ColumnHeader, dcBox8 As New ColumnHeader, dcBox9 As New ColumnHeader
-            Dim dcBox10 As New ColumnHeader
+            Dim Column1 As New ColumnHeader, Column2 As New ColumnHeader, Column3 As New ColumnHeader
+            Dim Column4 As New ColumnHeader, Column5 As New ColumnHeader, Column6 As New ColumnHeader
+            Dim Column7 As New ColumnHeader, Column8 As New ColumnHeader, Column9 As New ColumnHeader
+            Dim Column10 As New ColumnHeader
 
             If IntReportType = 2 Then
                 Me.Text = "Customer Details Report"
@@ -47,17 +47,17 @@ Public Class FrmReports
                 LblTotalAmountSale.Visible = False
                 ' Headers are labelled after AddRange. The list holds these same objects, so the
                 ' text still shows.
-                LvwReport.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {dcBox1, dcBox2, dcBox3, dcBox4, dcBox5, dcBox6, dcBox7, dcBox8, dcBox9, dcBox10})
-                dcBox1.Text = "Customer ID"
-                dcBox2.Text = "First Name"
-                dcBox3.Text = "Last Name"
-                dcBox4.Text = "Address"
-                dcBox5.Text = "City"
-                dcBox6.Text = "State"
-                dcBox7.Text = "Zip"
-                dcBox8.Text = "Phone"
-                dcBox9.Text = "Email"
-                dcBox10.Text = "Date of Birth"
+                LvwReport.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Column1, Column2, Column3, Column4, Column5, Column6, Column7, Column8, Column9, Column10})
+                Column1.Text = "Customer ID"
+                Column2.Text = "First Name"
+                Column3.Text = "Last Name"
+                Column4.Text = "Address"
+                Column5.Text = "City"
+                Column6.Text = "State"
+                Column7.Text = "Zip"
+                Column8.Text = "Phone"
+                Column9.Text = "Email"
+                Column10.Text = "Date of Birth"
 
                 ' The correlated count keeps only customers with five or more orders. Four orders
                 ' is not enough.
@@ -79,13 +79,13 @@ Public Class FrmReports
                 Me.Text = "Movies In Demand Report"
                 TxtTotalAmountSale.Enabled = False
                 LblTotalAmountSale.Visible = False
-                LvwReport.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {dcBox1, dcBox2, dcBox3, dcBox4, dcBox5, dcBox6})
-                dcBox1.Text = "Movie ID"
-                dcBox2.Text = "Movie Title"
-                dcBox3.Text = "Director"
-                dcBox4.Text = "Producer"
-                dcBox5.Text = "Category"
-                dcBox6.Text = "Release Year"
+                LvwReport.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Column1, Column2, Column3, Column4, Column5, Column6})
+                Column1.Text = "Movie ID"
+                Column2.Text = "Movie Title"
+                Column3.Text = "Director"
+                Column4.Text = "Producer"
+                Column5.Text = "Category"
+                Column6.Text = "Release Year"
 
                 ' The window is the last 7 days, rolling. IN lists each movie once however often
                 ' it was ordered. The inner joins drop any movie without a matching Director or
@@ -98,22 +98,22 @@ Public Class FrmReports
                 SqlConnection1.Open()
                 SqlDataAdapter1.Fill(DsDataSet, "MoviesInDemandReport")
                 Dim arrItems() As String
-                Dim st As String
-                Dim it As Integer
+                Dim strCategory As String
+                Dim intReleaseYear As Integer
                 For Each DR In DsDataSet.Tables("MoviesInDemandReport").Rows
                     ' Empty category and year become "" and 0 so the string conversion below does
                     ' not fail on DBNull.
                     If DR.IsNull(4) Then
-                        st = ""
+                        strCategory = ""
                     Else
-                        st = (DR(4))
+                        strCategory = DR(4)
                     End If
                     If DR.IsNull(5) Then
-                        it = 0
+                        intReleaseYear = 0
                     Else
-                        it = (DR(5))
+                        intReleaseYear = DR(5)
                     End If
-                    arrItems = New String() {DR(0), DR(1), DR(2), DR(3), st, it}
+                    arrItems = New String() {DR(0), DR(1), DR(2), DR(3), strCategory, intReleaseYear}
                     LvwReport.Items.Add(New ListViewItem(arrItems))
                 Next
             Else
@@ -121,13 +121,13 @@ Public Class FrmReports
                 TxtTotalAmountSale.Visible = True
                 LblTotalAmountSale.Visible = True
                 Dim myStr As String
-                LvwReport.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {dcBox1, dcBox2, dcBox3, dcBox4, dcBox5, dcBox6})
-                dcBox1.Text = "Order ID"
-                dcBox2.Text = "Order Date"
-                dcBox3.Text = "Movie ID"
-                dcBox4.Text = "Movie Title"
-                dcBox5.Text = "Quantity Ordered"
-                dcBox6.Text = "Order Value"
+                LvwReport.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Column1, Column2, Column3, Column4, Column5, Column6})
+                Column1.Text = "Order ID"
+                Column2.Text = "Order Date"
+                Column3.Text = "Movie ID"
+                Column4.Text = "Movie Title"
+                Column5.Text = "Quantity Ordered"
+                Column6.Text = "Order Value"
 
                 ' The cutoff is a rolling 24 hours on the server clock, not a calendar day. Run at
                 ' 10:00, it takes orders placed after 10:00 the day before.

@@ -84,18 +84,18 @@ Public Class FrmUpdateDelete
     End Sub
 
     Private Sub CmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSearch.Click
-        Dim SearchTextIsOkay As Boolean = False
+        Dim SearchTextIsBlank As Boolean = False
 
         'Make sure SearchText != ""
         If (TxtSearchText.Text.Trim() = "") Then
             MessageBox.Show("Please enter some text to search.")
-            ' True here means the keyword is blank. Every "If Not SearchTextIsOkay" below then
+            ' True here means the keyword is blank. Every "If Not SearchTextIsBlank" below then
             ' skips the WHERE clause, so after the message the whole table is listed.
-            SearchTextIsOkay = True
+            SearchTextIsBlank = True
         End If
 
         Dim StrTmp As String
-        Dim StrNot As String
+        Dim StrSQL As String
         Dim StrField As String
         ' Field names are matched case-insensitively, so "Producer ID" and "Video ID" below still
         ' match the items "Producer Id" and "Video Id".
@@ -109,67 +109,67 @@ Public Class FrmUpdateDelete
 
             ' The first selected column of every table must be its ID. Update and Delete read the
             ' ID from the first cell of the list row.
-            StrNot = "SELECT DISTINCT MovID, MovTitle, DirID, ProdID, Duration, Description, Category, ReleaseYear FROM Movie "
-            If Not SearchTextIsOkay Then
+            StrSQL = "SELECT DISTINCT MovID, MovTitle, DirID, ProdID, Duration, Description, Category, ReleaseYear FROM Movie "
+            If Not SearchTextIsBlank Then
                 If (String.Compare(StrField, "Movie Id", True) = 0) Then
-                    StrNot = StrNot & "WHERE MovID = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE MovID = "
+                    StrSQL = StrSQL & "@SearchText"
                 ElseIf (String.Compare(StrField, "Movie Title", True) = 0) Then
-                    StrNot = StrNot & "WHERE MovTitle LIKE "
+                    StrSQL = StrSQL & "WHERE MovTitle LIKE "
                     ' This is a prefix match. For example, "Sta" finds "Star Wars". Any % or _ the
                     ' user types still acts as a LIKE wildcard.
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 ElseIf (String.Compare(StrField, "Release Year", True) = 0) Then
-                    StrNot = StrNot & "WHERE ReleaseYear = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE ReleaseYear = "
+                    StrSQL = StrSQL & "@SearchText"
                 ElseIf (String.Compare(StrField, "Category", True) = 0) Then
-                    StrNot = StrNot & "WHERE Category = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE Category = "
+                    StrSQL = StrSQL & "@SearchText"
                 End If
             End If
         ElseIf (String.Compare(StrTmp, "Actor", True) = 0) Then
             Result = 1
 
-            StrNot = "SELECT DISTINCT ActorID, FirstName, LastName FROM Actor "
-            If Not SearchTextIsOkay Then
+            StrSQL = "SELECT DISTINCT ActorID, FirstName, LastName FROM Actor "
+            If Not SearchTextIsBlank Then
                 If (String.Compare(StrField, "Actor Id", True) = 0) Then
-                    StrNot = StrNot & "WHERE ActorID = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE ActorID = "
+                    StrSQL = StrSQL & "@SearchText"
                 ElseIf (String.Compare(StrField, "First Name", True) = 0) Then
-                    StrNot = StrNot & "WHERE FirstName LIKE "
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "WHERE FirstName LIKE "
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 ElseIf (String.Compare(StrField, "Last Name", True) = 0) Then
-                    StrNot = StrNot & "WHERE LastName LIKE "
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "WHERE LastName LIKE "
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 End If
             End If
         ElseIf (String.Compare(StrTmp, "Director", True) = 0) Then
             Result = 2
 
-            StrNot = "SELECT DISTINCT DirID, FirstName, LastName FROM Director "
-            If Not SearchTextIsOkay Then
+            StrSQL = "SELECT DISTINCT DirID, FirstName, LastName FROM Director "
+            If Not SearchTextIsBlank Then
                 If (String.Compare(StrField, "Director Id", True) = 0) Then
-                    StrNot = StrNot & "WHERE DirID = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE DirID = "
+                    StrSQL = StrSQL & "@SearchText"
                 ElseIf (String.Compare(StrField, "First Name", True) = 0) Then
-                    StrNot = StrNot & "WHERE FirstName LIKE "
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "WHERE FirstName LIKE "
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 ElseIf (String.Compare(StrField, "Last Name", True) = 0) Then
-                    StrNot = StrNot & "WHERE LastName LIKE "
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "WHERE LastName LIKE "
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 End If
             End If
         ElseIf (String.Compare(StrTmp, "Producer", True) = 0) Then
             Result = 3
 
-            StrNot = "SELECT DISTINCT ProdID, Name FROM Producer "
-            If Not SearchTextIsOkay Then
+            StrSQL = "SELECT DISTINCT ProdID, Name FROM Producer "
+            If Not SearchTextIsBlank Then
                 If (String.Compare(StrField, "Producer ID", True) = 0) Then
-                    StrNot = StrNot & "WHERE ProdID = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE ProdID = "
+                    StrSQL = StrSQL & "@SearchText"
                 ElseIf (String.Compare(StrField, "Name", True) = 0) Then
-                    StrNot = StrNot & "WHERE Name LIKE "
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "WHERE Name LIKE "
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 End If
             End If
 
@@ -177,49 +177,49 @@ Public Class FrmUpdateDelete
         ElseIf (String.Compare(StrTmp, "Video", True) = 0) Then
             Result = 4
 
-            StrNot = "SELECT DISTINCT VideoID, MovID, Format, Price FROM Video "
-            If Not SearchTextIsOkay Then
+            StrSQL = "SELECT DISTINCT VideoID, MovID, Format, Price FROM Video "
+            If Not SearchTextIsBlank Then
                 If (String.Compare(StrField, "Video ID", True) = 0) Then
-                    StrNot = StrNot & "WHERE VideoID = "
+                    StrSQL = StrSQL & "WHERE VideoID = "
                 ElseIf (String.Compare(StrField, "Format", True) = 0) Then
-                    StrNot = StrNot & "WHERE Format = "
+                    StrSQL = StrSQL & "WHERE Format = "
                 End If
                 ' This line is outside the field test, so it is appended whatever field is chosen.
-                StrNot = StrNot & "@SearchText"
+                StrSQL = StrSQL & "@SearchText"
             End If
         ElseIf (String.Compare(StrTmp, "Customer", True) = 0) Then
             Result = 5
-            StrNot = "SELECT DISTINCT CustID, FirstName, LastName, Address, City, State, Zip, Phone, Email FROM Customer "
-            If Not SearchTextIsOkay Then
+            StrSQL = "SELECT DISTINCT CustID, FirstName, LastName, Address, City, State, Zip, Phone, Email FROM Customer "
+            If Not SearchTextIsBlank Then
                 If (String.Compare(StrField, "Customer Id", True) = 0) Then
-                    StrNot = StrNot & "WHERE CustID = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE CustID = "
+                    StrSQL = StrSQL & "@SearchText"
                 ElseIf (String.Compare(StrField, "First Name", True) = 0) Then
-                    StrNot = StrNot & "WHERE FirstName LIKE "
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "WHERE FirstName LIKE "
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 ElseIf (String.Compare(StrField, "Last Name", True) = 0) Then
-                    StrNot = StrNot & "WHERE LastName LIKE "
-                    StrNot = StrNot & "@SearchText + '%'"
+                    StrSQL = StrSQL & "WHERE LastName LIKE "
+                    StrSQL = StrSQL & "@SearchText + '%'"
                 ElseIf (String.Compare(StrField, "State", True) = 0) Then
-                    StrNot = StrNot & "WHERE State = "
-                    StrNot = StrNot & "@SearchText"
+                    StrSQL = StrSQL & "WHERE State = "
+                    StrSQL = StrSQL & "@SearchText"
                 End If
             End If
         Else
             Result = -1
-            StrNot = ""
+            StrSQL = ""
         End If
 
         ' The keyword is bound as a parameter, not spliced into the SQL. It is untrimmed, so
         ' leading or trailing spaces take part in the match. When no WHERE clause was added, the
         ' parameter is simply unused.
-        Dim command As New System.Data.SqlClient.SqlCommand(StrNot, SqlConnection1)
+        Dim command As New System.Data.SqlClient.SqlCommand(StrSQL, SqlConnection1)
         command.Parameters.AddWithValue("@SearchText", Me.TxtSearchText.Text)
 
         'Create a DataSet.
         Dim DataSet1 As New System.Data.DataSet
         SqlDataAdapter1.SelectCommand = command
-        SqlDataAdapter1.SelectCommand.CommandText = StrNot
+        SqlDataAdapter1.SelectCommand.CommandText = StrSQL
         ' The connection is opened explicitly, so Fill leaves it open. It is closed at the end of
         ' this method, or here when the search fails.
         Try
@@ -249,9 +249,9 @@ Public Class FrmUpdateDelete
 
         Dim MyRow As DataRow 'DataRow
         Dim Count As Integer
-        Dim Count2 As Integer
+        Dim RowCount As Integer
 
-        Count2 = 0
+        RowCount = 0
 
         ' Headers must follow the SELECT column order above. Cell i of each row lands under header
         ' i.
@@ -403,8 +403,8 @@ Public Class FrmUpdateDelete
                         End If
                     End If
                 Next
-                Dim haha As String() = {Str0, Str1, Str2, Str3, Str4, Str5, Str6, Str7}
-                LvwSearchResult.Items.Add(New ListViewItem(haha))
+                Dim arrItems As String() = {Str0, Str1, Str2, Str3, Str4, Str5, Str6, Str7}
+                LvwSearchResult.Items.Add(New ListViewItem(arrItems))
 
             ElseIf (Result = 1) Then
                 'Iterate throgh the columns in a row.
@@ -427,8 +427,8 @@ Public Class FrmUpdateDelete
                         End If
                     End If
                 Next
-                Dim czcz As String() = {Str0, Str1, Str2}
-                LvwSearchResult.Items.Add(New ListViewItem(czcz))
+                Dim arrItems As String() = {Str0, Str1, Str2}
+                LvwSearchResult.Items.Add(New ListViewItem(arrItems))
 
             ElseIf (Result = 2) Then
                 'Iterate throgh the columns in a row.
@@ -451,8 +451,8 @@ Public Class FrmUpdateDelete
                         End If
                     End If
                 Next
-                Dim czcz As String() = {Str0, Str1, Str2}
-                LvwSearchResult.Items.Add(New ListViewItem(czcz))
+                Dim arrItems As String() = {Str0, Str1, Str2}
+                LvwSearchResult.Items.Add(New ListViewItem(arrItems))
 
             ElseIf (Result = 3) Then
                 For Count = 0 To 1
@@ -470,8 +470,8 @@ Public Class FrmUpdateDelete
                         End If
                     End If
                 Next
-                Dim czcz As String() = {Str0, Str1}
-                LvwSearchResult.Items.Add(New ListViewItem(czcz))
+                Dim arrItems As String() = {Str0, Str1}
+                LvwSearchResult.Items.Add(New ListViewItem(arrItems))
 
             ElseIf (Result = 4) Then
                 'Iterate throgh the columns in a row.
@@ -498,8 +498,8 @@ Public Class FrmUpdateDelete
                         End If
                     End If
                 Next
-                Dim czcz As String() = {Str0, Str1, Str2, Str3}
-                LvwSearchResult.Items.Add(New ListViewItem(czcz))
+                Dim arrItems As String() = {Str0, Str1, Str2, Str3}
+                LvwSearchResult.Items.Add(New ListViewItem(arrItems))
 
             ElseIf (Result = 5) Then
                 'Iterate throgh the columns in a row.
@@ -546,14 +546,14 @@ Public Class FrmUpdateDelete
                         End If
                     End If
                 Next
-                Dim czcz As String() = {Str0, Str1, Str2, Str3, Str4, Str5, Str6, Str7, Str8}
-                LvwSearchResult.Items.Add(New ListViewItem(czcz))
+                Dim arrItems As String() = {Str0, Str1, Str2, Str3, Str4, Str5, Str6, Str7, Str8}
+                LvwSearchResult.Items.Add(New ListViewItem(arrItems))
             End If
-            ' Count2 counts the rows added. Zero means the query matched nothing.
-            Count2 = Count2 + 1
+            ' RowCount counts the rows added. Zero means the query matched nothing.
+            RowCount = RowCount + 1
         Next
 
-        If (Count2 = 0) Then
+        If (RowCount = 0) Then
             'No record was found
             MessageBox.Show(StrTmp)
         End If

@@ -183,13 +183,13 @@ Public Class FrmInsertActor
                      "FROM Actor WHERE (ActorID = @ActorID)"
 
             ' Create database connection objects.
-            Dim SqlCmd As New sqlcommand(StrSQL, sqlconnection1)
+            Dim SqlCmd As New SqlCommand(StrSQL, SqlConnection1)
             ' The command is stored on the adapter but run directly, not through the adapter's
             ' Update. The numeric Parameters indexes below depend on the order of the Add calls.
             SqlDataAdapter1.InsertCommand = SqlCmd
 
             'Add parameters to the SqlDataAdapter1.InsertCommand() method
-            SqlDataAdapter1.InsertCommand.Connection = sqlconnection1
+            SqlDataAdapter1.InsertCommand.Connection = SqlConnection1
 
             'Insert command for Actor table with parameters
             SqlDataAdapter1.InsertCommand.Parameters.Add( _
@@ -377,13 +377,13 @@ Public Class FrmInsertActor
         End If
 
         ' Regardless of whether adding or updating, close the connection. 
-        sqlconnection1.close()
+        SqlConnection1.Close()
 
         ' release any resources held by the sqldataadapter1.                
-        sqldataadapter1.dispose()
+        SqlDataAdapter1.Dispose()
 
         ' get out of here.
-        Me.close()
+        Me.Close()
 
     End Sub
 
