@@ -46,7 +46,7 @@ Public Class FrmMain
         Dim ObjConnection As SqlConnection
         Dim ObjCommand As SqlCommand
         Dim StrSelection As String
-        Dim RecordExists As String
+        Dim RecordExists As Integer
 
         ObjConnection = New SqlConnection(StrConnectionString)
         ' COUNT always yields one row, so ExecuteScalar returns 0, not Nothing, when no customer
@@ -56,7 +56,7 @@ Public Class FrmMain
         ObjCommand = New SqlCommand(StrSelection, ObjConnection)
         ObjCommand.Parameters.AddWithValue("@CustID", custID)
         Try
-            RecordExists = CStr(ObjCommand.ExecuteScalar())
+            RecordExists = CInt(ObjCommand.ExecuteScalar())
         Finally
             ObjConnection.Close()
             ObjConnection.Dispose()
@@ -64,7 +64,7 @@ Public Class FrmMain
         End Try
 
         ' Any count above zero passes, so duplicate CustID rows still validate.
-        If CInt(RecordExists) > 0 Then
+        If RecordExists > 0 Then
             IsCustomerIDValid = True
         Else
             IsCustomerIDValid = False

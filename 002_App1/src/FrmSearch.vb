@@ -71,7 +71,6 @@ Public Class FrmSearch
         Dim TempArrayMovieName() As String
         Dim StrAutoSearch As String
         Dim BlnSearchTextBlank As Boolean
-        Dim Index As Integer
         Dim NumberofMoviesFound As Integer
         Dim SearchType As Integer
 
@@ -165,22 +164,21 @@ Public Class FrmSearch
             LvwSearchResult.Items.Add(New ListViewItem(TempArrayMovieName))
             NumberofMoviesFound = NumberofMoviesFound + 1
         Next
-        ' SearchType -1 shows no message.
-        Index = SearchType
         ' Ordering stays off until a search returns at least one row.
         If NumberofMoviesFound = 0 Then
             CmdPlaceOrder.Enabled = False
         Else
             CmdPlaceOrder.Enabled = True
         End If
+        ' SearchType -1 shows no message.
         If NumberofMoviesFound = 0 Then
-            If Index = 0 Then
+            If SearchType = 0 Then
                 MessageBox.Show("Couldn't find this movie.")
-            ElseIf Index = 1 Then
+            ElseIf SearchType = 1 Then
                 MessageBox.Show("Couldn't find any movie of this actor.")
-            ElseIf Index = 2 Then
+            ElseIf SearchType = 2 Then
                 MessageBox.Show("Couldn't find any movie of this director.")
-            ElseIf Index = 3 Then
+            ElseIf SearchType = 3 Then
                 MessageBox.Show("Couldn't find any movie of this producer.")
             End If
         End If
