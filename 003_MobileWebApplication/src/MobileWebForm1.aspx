@@ -24,7 +24,7 @@
   <mobile:Command id="cmdForm3" runat="server" Text="Next" />
 </mobile:Form>
 <mobile:Form id="Form4" runat="server">
-  <mobile:Label id="LblQusetion3Stem" runat="server" Text="3. Which film says &quot;May the Force be with you&quot;?" />
+  <mobile:Label id="LblQuestion3Stem" runat="server" Text="3. Which film says &quot;May the Force be with you&quot;?" />
   <mobile:SelectionList id="RdForm4" runat="server">
     <asp:ListItem>Star Wars</asp:ListItem>
     <asp:ListItem>Star Trek</asp:ListItem>

@@ -93,7 +93,7 @@ Public Class MobileWebForm1
     Protected WithEvents Form5 As System.Web.UI.MobileControls.Form
     Protected WithEvents CmdForm5 As System.Web.UI.MobileControls.Command
     Protected WithEvents Form4 As System.Web.UI.MobileControls.Form
-    Protected WithEvents LblQusetion3Stem As System.Web.UI.MobileControls.Label
+    Protected WithEvents LblQuestion3Stem As System.Web.UI.MobileControls.Label
     Protected WithEvents RdForm4 As System.Web.UI.MobileControls.SelectionList
     Protected WithEvents CmdForm4 As System.Web.UI.MobileControls.Command
     Protected WithEvents Form6 As System.Web.UI.MobileControls.Form
@@ -187,7 +187,7 @@ Public Class MobileWebForm1
 
         End If
         LblDisplay.Text = "Hi " + Session("UserName").ToString + ". Your score is " + Session("Score").ToString
-        LblDisplay1.Text = "The highest score in this quiz was scored by " + latestUser.ToString
+        LblDisplay1.Text = "The highest score in this quiz was scored by " + latestUser
 
         SqlConnection1.Close()
         DataAdapterObj.Dispose()

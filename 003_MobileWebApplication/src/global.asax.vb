@@ -20,7 +20,7 @@ Public Class [Global]
     End Sub
 
     Public Sub Session_Start(ByVal sender As Object, ByVal e As EventArgs)
-        Dim MaxScore As Integer, UserName As String
+
     End Sub
 
     Public Sub Application_AuthenticateRequest(ByVal sender As Object, ByVal e As EventArgs)
