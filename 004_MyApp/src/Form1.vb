@@ -154,7 +154,7 @@ Public Class Form1
         Dim objDoc As New Word.DocumentClass
         Dim docMemo As String
         Dim docAmount As String
-        Dim fileLength As String
+        Dim nAmountPara As Integer
         Dim nPara As Word.Range
         Dim writer As XmlTextWriter
 
@@ -168,13 +168,13 @@ Public Class Form1
             docMemo = docMemo.Substring(15, 5)
 
             'Get length of last paragraph (contains SP No)
-            fileLength = CStr(objDoc.Paragraphs.Count)
+            nAmountPara = objDoc.Paragraphs.Count
             ' Word paragraphs are 1-based, so with 10 paragraphs this reads paragraph 8.
-            fileLength = CStr(CDbl(fileLength) - 2)
+            nAmountPara = nAmountPara - 2
 
-            nPara = objDoc.Paragraphs.Item(CInt(fileLength)).Range
+            nPara = objDoc.Paragraphs.Item(nAmountPara).Range
             ' Unit 1 is a character, so this drops the trailing paragraph mark from the range.
-            nPara.MoveEnd("1", "-1")
+            nPara.MoveEnd(1, -1)
             docAmount = nPara.Text
             ' The amount is everything after offset 23. Shorter text throws.
             docAmount = docAmount.Substring(23)
@@ -279,7 +279,7 @@ Public Class Form1
                 ' Opens the file with whatever program Windows associates with it.
                 System.Diagnostics.Process.Start(LinkLabel1.Tag)
             Catch ex As Exception
-                MsgBox(ex.Message.ToString)
+                MsgBox(ex.Message)
             End Try
         End If
     End Sub
