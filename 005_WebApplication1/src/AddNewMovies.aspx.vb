@@ -83,15 +83,15 @@ Public Class AddNewMovies
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Put user code to initialize the page here
         Dim cn As SqlConnection
-        Dim cmd As SqlDataAdapter
+        Dim da As SqlDataAdapter
         Dim ds As DataSet
         ' The lists are filled only on the first request. The click handler reads the selections
         ' kept across the postback.
         If Not IsPostBack Then
             cn = New SqlConnection(Application("strConnect"))
-            cmd = New SqlDataAdapter("Select ProdId,Name from Producer", cn)
+            da = New SqlDataAdapter("Select ProdId,Name from Producer", cn)
             ds = New DataSet
-            cmd.Fill(ds)
+            da.Fill(ds)
             Me.cmbProducer.DataSource = ds
             Me.cmbProducer.DataMember = ds.Tables(0).ToString
             Me.cmbProducer.DataTextField = "Name"
@@ -114,7 +114,7 @@ Public Class AddNewMovies
 
         Try
             Dim cmdMasters As SqlCommand
-            Dim strSelect As String
+            Dim strInsert As String
             ' Hides any error left from an earlier failed attempt.
             Me.Label8.Visible = False
             oConn.Open()
@@ -131,11 +131,11 @@ Public Class AddNewMovies
             MovieId = "M" + MovieId
             oConn.Close()
             ' There is no column list, so the values must follow the Movie table's column order.
-            strSelect = "insert into Movie values (@MovieId, @MovTitle, @DirId,@ProdId,@Duration,@Description,@Category,@ReleaseYear);"
+            strInsert = "insert into Movie values (@MovieId, @MovTitle, @DirId,@ProdId,@Duration,@Description,@Category,@ReleaseYear);"
             oConn.Open()
 
 
-            Dim cmdInsert As SqlCommand = New SqlCommand(strSelect, oConn)
+            Dim cmdInsert As SqlCommand = New SqlCommand(strInsert, oConn)
 
             cmdInsert.Parameters.Add(New SqlParameter("@MovieId", SqlDbType.VarChar, 11))
             cmdInsert.Parameters("@MovieId").Value = MovieId
@@ -173,7 +173,7 @@ Public Class AddNewMovies
             oConn.Close()
             Me.Label8.Visible = True
             ' Only the exception's Source is shown, not its message.
-            Me.Label8.Text = excp.Source.ToString()
+            Me.Label8.Text = excp.Source
         End Try
 
     End Sub

@@ -47,8 +47,8 @@ Public Class AddNewProducer
         strConnect = Application.Item("strConnect")
         cnn = New SqlConnection(strConnect)
         Try
-            lblError.Visible = 0
-            Dim ProddId As String
+            lblError.Visible = False
+            Dim ProdId As String
             cnn.Open()
             ' Characters 2 to 5 of each ID are read as a number and incremented. For example, a
             ' highest ID of "P0004" gives 4 + 1 = 5, and an empty table gives 0 + 1 = 1.
@@ -57,10 +57,10 @@ Public Class AddNewProducer
             ' The aggregate always returns exactly one row, so the loop body runs once.
             rdr = cmd.ExecuteReader(CommandBehavior.SingleRow)
             While rdr.Read
-                ProddId = rdr.GetInt32(0).ToString("0000")
+                ProdId = rdr.GetInt32(0).ToString("0000")
             End While
             ' The number fills the four characters after the prefix, so 5 becomes "P0005".
-            ProddId = "P" + ProddId
+            ProdId = "P" + ProdId
             ' Closing the connection also ends the reader, which must happen before the insert can
             ' use this connection.
             cnn.Close()
@@ -72,19 +72,19 @@ Public Class AddNewProducer
             cnn.Open()
             Dim InsertCmd As SqlCommand = New SqlCommand(str, cnn)
             InsertCmd.Parameters.Add(New SqlParameter("@ProdId", System.Data.SqlDbType.VarChar, 11))
-            InsertCmd.Parameters("@ProdId").Value = ProddId
+            InsertCmd.Parameters("@ProdId").Value = ProdId
             InsertCmd.Parameters.Add(New SqlParameter("@Name", System.Data.SqlDbType.VarChar, 40))
             InsertCmd.Parameters("@Name").Value = txtName.Text
             InsertCmd.ExecuteNonQuery()
             InsertCmd.Connection.Close()
 
-            lblError.Visible = 1
+            lblError.Visible = True
             lblError.Text = "Producer Added Successfully"
         Catch exc As Exception
             cnn.Close()
-            lblError.Visible = 1
+            lblError.Visible = True
             ' This shows the name of the component that raised the error, not its message.
-            lblError.Text = exc.Source.ToString
+            lblError.Text = exc.Source
         End Try
     End Sub
 

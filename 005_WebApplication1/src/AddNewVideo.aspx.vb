@@ -67,7 +67,7 @@ Public Class AddNewVideo
         cnn = New SqlConnection(connect)
         Try
 
-            lblError.Visible = 0
+            lblError.Visible = False
             Dim videoId As String
             cnn.Open()
             ' Characters 2 to 5 of each ID are read as a number and incremented. For example,
@@ -102,13 +102,13 @@ Public Class AddNewVideo
             InsertCmd.ExecuteNonQuery()
             InsertCmd.Connection.Close()
 
-            lblError.Visible = 1
+            lblError.Visible = True
             lblError.Text = "Video Added Successfully"
         Catch exc As Exception
             cnn.Close()
-            lblError.Visible = 1
+            lblError.Visible = True
             ' This shows the name of the component that raised the error, not its message.
-            lblError.Text = exc.Source.ToString
+            lblError.Text = exc.Source
         End Try
     End Sub
 

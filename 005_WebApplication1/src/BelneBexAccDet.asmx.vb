@@ -44,41 +44,41 @@ Public Class BelneBexAccDet
 
     'Function to get the orders of a customer from the Orders table
     <WebMethod()> Public Function GetMyAccount(ByVal CustomerID As String) As DataSet
-        Dim PrecisionSQLConnect As String
-        Dim PrecisionSQLCmd As String
+        Dim strConnect As String
+        Dim strSQL As String
         Dim myRentalsDs As DataSet
         Dim mySqlConnection As SqlConnection
         Dim mySqlDataAdapter As SqlDataAdapter
         myRentalsDs = New DataSet()
-        PrecisionSQLConnect = Application("strConnect")
-        PrecisionSQLCmd = "SELECT Orders.OrderID, Orders.OrderDate AS [Order Date], " & _
+        strConnect = Application("strConnect")
+        strSQL = "SELECT Orders.OrderID, Orders.OrderDate AS [Order Date], " & _
             "Orders.TotalQtyOrdered as [Total Quantity Ordered], " & _
             "Orders.OrderValue as [Order Value] FROM Orders WHERE " & _
             "orders.CustID = @CustID"
-        mySqlConnection = New SqlConnection(PrecisionSQLConnect)
-        mySqlDataAdapter = New SqlDataAdapter(PrecisionSQLCmd, mySqlConnection)
+        mySqlConnection = New SqlConnection(strConnect)
+        mySqlDataAdapter = New SqlDataAdapter(strSQL, mySqlConnection)
         mySqlDataAdapter.SelectCommand.Parameters.Add(New SqlParameter("@CustID", "" & CustomerID))
         mySqlDataAdapter.Fill(myRentalsDs)
         Return myRentalsDs
     End Function
     'Function to fetch the videos of an order from the table OrderDetail
     <WebMethod()> Public Function GetMyAccountDetails(ByVal OrderID As String) As DataSet
-        Dim PrecisionSQLConnect As String
-        Dim PrecisionSQLCmd As String
+        Dim strConnect As String
+        Dim strSQL As String
         Dim myRentalsDs As DataSet
         Dim mySqlConnection As SqlConnection
         Dim mySqlDataAdapter As SqlDataAdapter
         myRentalsDs = New DataSet()
-        PrecisionSQLConnect = Application("strConnect")
-        PrecisionSQLCmd = "SELECT Movie.MovTitle as [Movie Title], " & _
+        strConnect = Application("strConnect")
+        strSQL = "SELECT Movie.MovTitle as [Movie Title], " & _
               "OrderDetail.VideoID, OrderDetail.Qty, Video.Format, " & _
               "Video.Price, Movie.MovID AS [Movie ID] FROM OrderDetail " & _
               "INNER JOIN Video ON OrderDetail.VideoID = Video.VideoID " & _
               "INNER JOIN Movie ON Video.MovID = Movie.MovID WHERE " & _
               "OrderDetail.OrderID = @OrderID"
 
-        mySqlConnection = New SqlConnection(PrecisionSQLConnect)
-        mySqlDataAdapter = New SqlDataAdapter(PrecisionSQLCmd, mySqlConnection)
+        mySqlConnection = New SqlConnection(strConnect)
+        mySqlDataAdapter = New SqlDataAdapter(strSQL, mySqlConnection)
         mySqlDataAdapter.SelectCommand.Parameters.Add(New SqlParameter("@OrderID", "" & OrderID))
         mySqlDataAdapter.Fill(myRentalsDs)
         Return myRentalsDs

@@ -58,18 +58,18 @@ Public Class MyAccount
     End Sub
 
     Private Sub CustomValidator1_ServerValidate(ByVal source As System.Object, ByVal args As System.Web.UI.WebControls.ServerValidateEventArgs) Handles CustomValidator1.ServerValidate
-        Dim PrecisionSQLConnect As String
-        Dim PrecisionSQLCmd As String
+        Dim strConnect As String
+        Dim strSQL As String
         Dim myCustomerDs As DataSet
         Dim mySqlConnection As SqlConnection
         Dim mySqlDataAdapter As SqlDataAdapter
 
         myCustomerDs = New DataSet
 
-        PrecisionSQLConnect = Application("strConnect")
-        PrecisionSQLCmd = "Select * from Customer where CustId=@CustId"
-        mySqlConnection = New SqlConnection(PrecisionSQLConnect)
-        mySqlDataAdapter = New SqlDataAdapter(PrecisionSQLCmd, mySqlConnection)
+        strConnect = Application("strConnect")
+        strSQL = "Select * from Customer where CustId=@CustId"
+        mySqlConnection = New SqlConnection(strConnect)
+        mySqlDataAdapter = New SqlDataAdapter(strSQL, mySqlConnection)
         mySqlDataAdapter.SelectCommand.Parameters.Add(New SqlParameter("@CustId", "" & args.Value))
         ' Text that is no whole number is no customer's ID, and is not looked up.
         If Integer.TryParse(args.Value, Nothing) Then

@@ -106,9 +106,9 @@ Public Class Producer1
 
     Private Sub DataGrid1_DeleteCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DataGrid1.DeleteCommand
         Dim ProdID As String = Me.DataGrid1.DataKeys(e.Item.ItemIndex).ToString()
-        Dim customerRow As dsProducer.ProducerRow
-        customerRow = Me.DsProducer1.Producer.FindByProdID(ProdID)
-        customerRow.Delete()
+        Dim producerRow As dsProducer.ProducerRow
+        producerRow = Me.DsProducer1.Producer.FindByProdID(ProdID)
+        producerRow.Delete()
         Me.SqlDataAdapter1.Update(Me.DsProducer1, "Producer")
         ' The only row of the last page is gone with it: show the page before.
         If Me.DataGrid1.Items.Count = 1 AndAlso Me.DataGrid1.CurrentPageIndex > 0 Then Me.DataGrid1.CurrentPageIndex -= 1
@@ -128,12 +128,11 @@ Public Class Producer1
 
     Private Sub DataGrid1_UpdateCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DataGrid1.UpdateCommand
         Dim ProdID As String = Me.DataGrid1.DataKeys(e.Item.ItemIndex).ToString()
-        Dim txt1 As System.Web.UI.WebControls.TextBox = CType(e.Item.Cells(3).Controls(0), System.Web.UI.WebControls.TextBox)
-        Dim txt As String = txt1.Text
-        Dim customerRow As dsProducer.ProducerRow
-        customerRow = Me.DsProducer1.Producer.FindByProdID(ProdID)
-        customerRow.ProdID = ProdID
-        customerRow.Name = txt
+        Dim txtName As System.Web.UI.WebControls.TextBox = CType(e.Item.Cells(3).Controls(0), System.Web.UI.WebControls.TextBox)
+        Dim producerRow As dsProducer.ProducerRow
+        producerRow = Me.DsProducer1.Producer.FindByProdID(ProdID)
+        producerRow.ProdID = ProdID
+        producerRow.Name = txtName.Text
         Me.SqlDataAdapter1.Update(Me.DsProducer1)
 
         ' set the datagrid not editable

@@ -150,8 +150,6 @@ Public Class Search
             If (Action = "Page") Then
                 Exit Sub
             End If
-            Dim strtemp As String = LblSelectMovies.Text
-
             LblSelectMovies.Text = "You Need to Login before adding an Item to your cart.If you have not Registered, then register yourself to Place and Order"
             Exit Sub
         End If
@@ -160,7 +158,7 @@ Public Class Search
 
         Dim strMovie, strMovId, strFormat, strSQL As String
         Dim strVideoId As String
-        Dim intPrice As Decimal
+        Dim decPrice As Decimal
         Dim row As DataRow
 
         Action = e.CommandName.ToString
@@ -169,9 +167,9 @@ Public Class Search
         End If
 
         ''Retrieve the Movie Id from the selected Row
-        strMovId = CType(e.Item.Cells(1), TableCell).Text
+        strMovId = e.Item.Cells(1).Text
         ''Retrieve the Format of Movie from the Selected Row
-        strFormat = CType(e.Item.Cells(3), TableCell).Text
+        strFormat = e.Item.Cells(3).Text
 
         ''Get Video Id from the video table, Which is selected from a Grid
         Dim strConnect As Object = Application("strConnect")
@@ -186,7 +184,7 @@ Public Class Search
             strMovie = objDataReader.GetString(1)
             strVideoId = objDataReader.GetString(2)
             strFormat = objDataReader.GetString(3)
-            intPrice = objDataReader.GetDecimal(4)
+            decPrice = objDataReader.GetDecimal(4)
         Loop
         objDataReader.Close()
         objConnect.Close()
@@ -207,7 +205,7 @@ Public Class Search
         row(1) = strMovie
         row(2) = strVideoId
         row(3) = strFormat
-        row(4) = intPrice
+        row(4) = decPrice
         row(5) = 1
         ' Finally, add the row to the datatable.
         Cart.Rows.Add(row)
@@ -239,24 +237,24 @@ Public Class Search
     Private Sub DataGrid3_UpdateCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DataGrid3.UpdateCommand
         ''Update Quantity and then Refill the data Grid.
         Dim strMovId, strMovie, strVideoId, strFormat, strPrice, strQty, OldId As String
-        Dim text2 As System.Web.UI.WebControls.TextBox
+        Dim txtQty As System.Web.UI.WebControls.TextBox
         Dim newQty As Double
 
-        strMovId = CType(e.Item.Cells(2), TableCell).Text
-        strMovie = CType(e.Item.Cells(3), TableCell).Text
-        strVideoId = CType(e.Item.Cells(4), TableCell).Text
+        strMovId = e.Item.Cells(2).Text
+        strMovie = e.Item.Cells(3).Text
+        strVideoId = e.Item.Cells(4).Text
 
-        strFormat = CType(e.Item.Cells(5), TableCell).Text
-        text2 = CType(e.Item.Cells(7).Controls(0), System.Web.UI.WebControls.TextBox)
-        strPrice = CType(e.Item.Cells(6), TableCell).Text
-        strQty = text2.Text
-        If Not IsNumeric(text2.Text) Then
+        strFormat = e.Item.Cells(5).Text
+        txtQty = CType(e.Item.Cells(7).Controls(0), System.Web.UI.WebControls.TextBox)
+        strPrice = e.Item.Cells(6).Text
+        strQty = txtQty.Text
+        If Not IsNumeric(txtQty.Text) Then
             Label2.Visible = True
             Label2.Text = "Quantity should be a positive Numeric value"
             Exit Sub
         End If
 
-        newQty = CDbl((strQty))
+        newQty = CDbl(strQty)
         If newQty <= 0 OrElse newQty <> Int(newQty) Then
             Label2.Visible = True
             Label2.Text = "Quantity should be a positive Numeric value"
@@ -265,7 +263,7 @@ Public Class Search
             Label2.Visible = False
         End If
 
-        OldId = CType(e.Item.Cells(2), TableCell).Text
+        OldId = e.Item.Cells(2).Text
 
         Dim newrow As DataRow
         Cart = CType(Session("ShoppingCart"), DataTable)
@@ -303,10 +301,10 @@ Public Class Search
     Private Sub DataGrid3_DeleteCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles DataGrid3.DeleteCommand
         Dim strMovId As String
 
-        strMovId = CType(e.Item.Cells(2), TableCell).Text
+        strMovId = e.Item.Cells(2).Text
         Cart = CType(Session("ShoppingCart"), DataTable)
         CartView = New DataView(Cart)
-        CartView.RowFilter = "MovId='" & strMovId & "' AND VideoId='" & CType(e.Item.Cells(4), TableCell).Text & "'"
+        CartView.RowFilter = "MovId='" & strMovId & "' AND VideoId='" & e.Item.Cells(4).Text & "'"
         If (CartView.Count > 0) Then
             CartView.Delete(0)
         End If
@@ -331,10 +329,8 @@ Public Class Search
             Label2.Visible = False
         End If
         Dim Qty As String
-        Dim subTotal As Integer
         Dim Total As Decimal
         Total = 0
-        subTotal = 0
         icount = 0
         For i = 0 To iItemCount - 1
             Dim myVideoPrice As Decimal = CType(CartView(i).Item(4), Decimal)
@@ -372,21 +368,21 @@ Public Class Search
             objConnect.Close()
 
             Dim objNewCommand As SqlCommand
-            Dim strPrice As String
+            Dim strOrderNo As String
             Dim CustId As String
-            strPrice = OrderId
+            strOrderNo = OrderId
             OrderId = "O"
-            If strPrice.Length = 1 Then
+            If strOrderNo.Length = 1 Then
 
                 OrderId = OrderId + "000"
-            ElseIf strPrice.Length = 2 Then
+            ElseIf strOrderNo.Length = 2 Then
 
                 OrderId = OrderId + "00"
-            ElseIf strPrice.Length = 3 Then
+            ElseIf strOrderNo.Length = 3 Then
 
                 OrderId = OrderId + "0"
             End If
-            OrderId = OrderId + strPrice
+            OrderId = OrderId + strOrderNo
             CustId = CStr(Session("CustId"))
 
             objConnect.Open()
