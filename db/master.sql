@@ -1,4 +1,4 @@
--- Catalog master: the quiz's high score (003_MobileWebApplication), one row for the best player.
+-- Catalog master: the quiz's high score (MobileWebApplication), one row for the best player.
 
 CREATE TABLE Userrecord (
     UserName varchar(50) PRIMARY KEY,

@@ -1,6 +1,6 @@
--- Catalog movies: the shop's people, films, videos, customers and orders (001_Admin, 002_App1,
--- 005_WebApplication1). Columns are in the order that INSERT ... VALUES without a column list
--- needs: Movie, Producer, Video and Orders are filled that way by 005_WebApplication1.
+-- Catalog movies: the shop's people, films, videos, customers and orders (Admin, App1,
+-- WebApplication1). Columns are in the order that INSERT ... VALUES without a column list
+-- needs: Movie, Producer, Video and Orders are filled that way by WebApplication1.
 
 CREATE TABLE Actor (
     ActorID varchar(5) PRIMARY KEY,

@@ -1,5 +1,5 @@
 ''' <summary>
-''' 001_Admin's jobs, each opened from the main window's menus as the staff opens them.
+''' Admin's jobs, each opened from the main window's menus as the staff opens them.
 ''' </summary>
 Public Class AdminTests
     Inherits FormTests
@@ -319,7 +319,7 @@ Public Class AdminTests
     End Sub
 End Class
 
-''' <summary>001_Admin's checks that refuse a form before anything is sent.</summary>
+''' <summary>Admin's checks that refuse a form before anything is sent.</summary>
 Public Class AdminChecksTests
 
     <Fact>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' 002_App1's jobs, from its main window as a customer uses it. Movies show in the search only
+''' App1's jobs, from its main window as a customer uses it. Movies show in the search only
 ''' with ActorMovie rows, which no screen writes, so the class puts a small catalogue in place.
 ''' </summary>
 Public Class App1Tests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' 004_MyApp's jobs. Form1 loads its icons from the working directory (the build copies them to
+''' MyApp's jobs. Form1 loads its icons from the working directory (the build copies them to
 ''' this assembly's folder); the event log needs MONO_EVENTLOG_TYPE, which .ci/run sets.
 ''' </summary>
 Public Class MyAppTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' What 005_WebApplication1's tests share: the site's address (bash webhost 005_WebApplication1 8080),
+''' What WebApplication1's tests share: the site's address (bash webhost src/WebApplication1 8080),
 ''' the postback targets of its grids' links, and the rows its pages need,
 ''' added once: eleven producers, two movies with a video, a director and an actor each, and a customer
 ''' with eleven orders of Webtest Alpha made today and one of Webtest Beta made ten days ago.

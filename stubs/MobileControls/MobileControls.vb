@@ -1,5 +1,5 @@
 ' Stand-in for the ASP.NET mobile controls (System.Web.Mobile.dll, empty on Mono), with only what
-' 003_MobileWebApplication's page and markup use, built on the Web Forms controls: a MobilePage holds
+' MobileWebApplication's page and markup use, built on the Web Forms controls: a MobilePage holds
 ' several Forms of which only the active one renders; ActiveForm is kept in the page's view state
 ' across postbacks, and setting it raises that form's Activate. The validator renders its message
 ' only when its check failed.

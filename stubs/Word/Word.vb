@@ -1,5 +1,5 @@
 ' Stand-in for Microsoft Word's COM automation (Word.ApplicationClass and friends), which can't be
-' had on Linux. It offers only what 004_MyApp's Form1 calls: Documents.Open, Paragraphs.Count,
+' had on Linux. It offers only what MyApp's Form1 calls: Documents.Open, Paragraphs.Count,
 ' Paragraphs.Item(i).Range, Range.Text, Range.MoveEnd(character, count) and Quit. A document is
 ' read as plain text, one paragraph per line, each paragraph ending with Word's paragraph mark
 ' (vbCr); the file is read whole and released at once.
